@@ -1,0 +1,16 @@
+''' <summary>
+''' Empty form; its only setup is the title in designer code.
+''' </summary>
+Public Class frmAddin
+
+	Public Sub New()
+		MyBase.New()
+
+		'This call is required by the Windows Form Designer.
+		InitializeComponent()
+
+		'Add any initialization after the InitializeComponent() call
+
+	End Sub
+
+End Class

@@ -1,0 +1,16 @@
+''' <summary>
+''' Form holding the chooser control and the Save and Cancel buttons.
+''' </summary>
+Public Class frmFieldChooser
+
+    Public Sub New()
+        MyBase.New()
+
+        'This call is required by the Windows Form Designer.
+        InitializeComponent()
+
+        'Add any initialization after the InitializeComponent() call
+
+    End Sub
+
+End Class

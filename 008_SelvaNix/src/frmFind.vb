@@ -1,0 +1,7 @@
+Public Class frmFind
+
+    Public Sub New()
+        InitializeComponent()
+    End Sub
+
+End Class

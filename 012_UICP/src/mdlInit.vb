@@ -1,0 +1,27 @@
+Imports System.Diagnostics
+
+Module mdlInit
+
+    ''' <summary>
+    ''' ÊÌÓíá ÇáÏÇáÉ ÇáÑÆíÓíÉ
+    ''' </summary>
+    <STAThread()> _
+    Public Sub Main()
+
+        Dim pro As Process
+        Dim command As String = Environment.CommandLine
+
+        ' Case-sensitive match that also scans the program path, which Environment.CommandLine
+        ' includes.
+        If command.IndexOf("Type") = -1 Then
+            Exit Sub
+        End If
+
+        pro = New Process
+
+        ' The whole command line is passed as the arguments.
+        Process.Start("http://www.vendor-site.example/admin/RemoveCardPhone.aspx", command)
+
+    End Sub
+
+End Module
