@@ -18,4 +18,13 @@ Public Class frmSettings
 
 #End Region
 
+    ''' <summary>
+    ''' Puts the chosen sound file into the reminder sound field; Cancel leaves the field as it is.
+    ''' </summary>
+    Private Sub btnChooseFile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnChooseFile.Click
+        If OpenFileDialog1.ShowDialog(Me) = DialogResult.OK Then
+            ctlReminderSound.Text = OpenFileDialog1.FileName
+        End If
+    End Sub
+
 End Class

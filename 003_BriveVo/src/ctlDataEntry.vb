@@ -26,6 +26,15 @@ Public Class ctlDataEntry
 
 #Region " Properties "
 
+    ' Settings the form designer keeps for the panel.
+    Public Property CtlDTP As System.Windows.Forms.DateTimePicker
+    Public Property CtlMainToolTip As System.Windows.Forms.ToolTip
+    Public Property CtlToolbar1 As System.Windows.Forms.ToolBar
+    Public Property CtlToolbar2 As System.Windows.Forms.ToolBar
+    Public Property GBLDontClearList As ArrayList
+    Public Property GBLWork As String
+    Public Property ShowTips As Boolean
+
     Public Property BackColor() As System.Drawing.Color
         Get
             Return pnlFields.BackColor

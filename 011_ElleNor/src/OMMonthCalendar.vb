@@ -75,6 +75,19 @@ Public Class OMMonthCalendar
     Private m_dteStartDate As Date
     Private dteFirstDateInCalendar, dteLastDateInCalendar As Date
     Private Const COLUMNS As Integer = 6
+    ''' <summary>
+    ''' The appointments LoadAppointments places, with DateBegin, AllDay, Subject and Location.
+    ''' </summary>
+    Public dtAppointments As DataTable
+
+    ''' <summary>The day's number in a week from Sunday (1) to Saturday (7).</summary>
+    Private Function GetDayNumber(ByVal Day As DayOfWeek) As Integer
+        Return Day + 1
+    End Function
+
+    Private Function DaysInMonth(ByVal Year As Integer, ByVal Month As Integer) As Integer
+        Return Date.DaysInMonth(Year, Month)
+    End Function
 
 #Region " Print "
 
@@ -343,7 +356,7 @@ Public Class OMMonthCalendar
         Set(ByVal Value As Date)
 
             'Set the day numbers only if the start date does not occure in this month
-            If Value.Month <> m_dteStartDate.Month Then
+            If Value.Month <> m_dteStartDate.Month OrElse Value.Year <> m_dteStartDate.Year Then
                 m_dteStartDate = Value
                 ' SetDaysProperties resets m_dteStartDate to the 1st of its month, so the getter
                 ' returns the 1st.

@@ -10,6 +10,9 @@ Public Class ClsRegistry
     Enum MainKey As Integer
         CurrentUser = 1
         LocalMachine = 2
+        CURRENT_USER = CurrentUser
+        HKLM = LocalMachine
+        HKEY_LOCAL_MACHINE = LocalMachine
     End Enum
 
     Public Function GetKey(ByVal Key As String, ByVal mainKey As MainKey, ByVal attribute As String) As Object

@@ -41,7 +41,7 @@ Namespace Calendar
         End Property
 
 
-        Public Sub Paint(ByVal grp As Graphics)
+        Public Overrides Sub Paint(ByVal grp As Graphics)
             MyBase.Paint(grp)
             Dim intRect As Integer
             Dim img As Icon
@@ -289,7 +289,16 @@ Namespace Calendar
 
                     ' SND_SYNC is 0, so this call blocks until the sound ends and the window opens
                     ' afterwards. SND_NODEFAULT means nothing plays if the file cannot be played.
-                    PlaySound(m_strSoundFile, SND_NODEFAULT)
+                    Try
+                        PlaySound(m_strSoundFile, SND_NODEFAULT)
+                    Catch ex As DllNotFoundException
+                        ' winmm.dll is Windows' own; elsewhere the sound plays through SoundPlayer.
+                        Try
+                            Call New Media.SoundPlayer(m_strSoundFile).PlaySync()
+                        Catch exSound As Exception
+                            ' As with SND_NODEFAULT, a sound that cannot play stays silent.
+                        End Try
+                    End Try
 
                 End If
                 .Show()

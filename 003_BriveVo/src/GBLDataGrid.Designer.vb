@@ -1,4 +1,4 @@
-Partial Class PELLETECDataGrid
+Partial Class GBLDataGrid
     Inherits System.Windows.Forms.DataGrid
 
     'UserControl overrides dispose to clean up the component list.
@@ -19,9 +19,9 @@ Partial Class PELLETECDataGrid
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
         '
-        'PELLETECDataGrid
+        'GBLDataGrid
         '
-        Me.Name = "PELLETECDataGrid"
+        Me.Name = "GBLDataGrid"
         Me.Size = New System.Drawing.Size(320, 150)
 
     End Sub

@@ -1,0 +1,19 @@
+''' <summary>
+''' The reminder window. Reminder drives its controls.
+''' </summary>
+Public Class frmReminder
+    Inherits System.Windows.Forms.Form
+
+#Region " Windows Form Designer generated code "
+
+    Public Sub New()
+        MyBase.New()
+
+        'This call is required by the Windows Form Designer.
+        InitializeComponent()
+
+    End Sub
+
+#End Region
+
+End Class
