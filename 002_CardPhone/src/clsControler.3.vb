@@ -118,7 +118,7 @@ Partial Public Class clsControler
             Me.mnuTools_Settings = .mnuTools_Settings
             Me.mnuToolsReports_Contacts = .mnuToolsReports_Contacts
             Me.MenuItem1 = .MenuItem1
-            Me.mnuHelp_Open = .mnuHelp_Open
+            Me.mnuHelp_Open = .mnuHelp_Open_1
             Me.mnuHelp_About = .mnuHelp_About
             Me.ctlFileDialog = .ctlFileDialog
             Me.ctlHlp = .ctlHlp
@@ -185,7 +185,7 @@ Partial Public Class clsControler
             'load calendar control if not already loaded
             If ctlCalendar.WasLoaded = False Then
                 'load calendar control
-                ctlCalendar.LoadCalendar(strCurrentDir & "\Calendar")
+                ctlCalendar.LoadCalendar(strCurrentDir & "\calendar")
                 ' The sound file is applied only on the first load, so a later change to the
                 ' setting is not picked up here.
                 ctlCalendar.ReminderSoundFile = objSettings.ReminderSoundFile

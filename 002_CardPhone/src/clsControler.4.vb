@@ -376,8 +376,8 @@ Partial Public Class clsControler
                     objAddin = New OMAddin.clsAddin
                     With objAddin
                         .LoadAddIns(strCurrentDir & "/addin", mnuContacts)
-                        .Connection = objConn.Connection
                         .Cards = objCards
+                        .Connection = objConn.Connection
                     End With
                 End If
             Catch ex As Exception

@@ -128,18 +128,18 @@ Partial Public Class clsControler
 
             If aintSelected.Length = 1 Then
                 '** We need to get the current ID selected
-                objNotes.Delete(dtContacts.Rows(aintSelected(0))("ID"))
-                dtContacts.Rows(aintSelected(0)).Delete()
+                objNotes.Delete(dtContacts.DefaultView(aintSelected(0))("ID"))
+                dtContacts.DefaultView(aintSelected(0)).Row.Delete()
             Else
                 i = 0
-                For lngIdx = 0 To aintSelected.Length - 1
+                For lngIdx = aintSelected.Length - 1 To 0 Step -1
                     ReDim Preserve astrID(i)
                     ' Each ID is read before its row is deleted, because a DataRow marked Deleted
-                    ' throws when its current values are read. Rows loaded from the database stay
-                    ' in Rows as Deleted until the changes are accepted, so the remaining indices
-                    ' in aintSelected still point at the same rows.
-                    astrID(i) = dtContacts.Rows(aintSelected(lngIdx))("ID")
-                    dtContacts.Rows(aintSelected(lngIdx)).Delete()
+                    ' throws when its current values are read. A deleted row leaves the sorted
+                    ' view, so the rows are taken from the last selected index down, and the
+                    ' remaining indices in aintSelected still point at the same rows.
+                    astrID(i) = dtContacts.DefaultView(aintSelected(lngIdx))("ID")
+                    dtContacts.DefaultView(aintSelected(lngIdx)).Row.Delete()
                     i += 1
                 Next
 
@@ -324,7 +324,7 @@ Partial Public Class clsControler
                 aintSelected = GridSelectedIndices()
 
                 If aintSelected.Length = 1 Then
-                    strEmail = objGeneral.DBValueToStr(dtContacts.Rows(grdContacts.CurrentRowIndex)("EMail"))
+                    strEmail = objGeneral.DBValueToStr(dtContacts.DefaultView(grdContacts.CurrentRowIndex)("EMail"))
 
                     If strEmail = "" Then
                         MessageBox.Show("This contact does not have E-Mail associated", "CardPhone", MessageBoxButtons.OK)
@@ -332,7 +332,7 @@ Partial Public Class clsControler
                     End If
                 Else
                     For l = 0 To aintSelected.Length - 1
-                        strFirstName = objGeneral.DBValueToStr(dtContacts.Rows(aintSelected(l))("EMail"))
+                        strFirstName = objGeneral.DBValueToStr(dtContacts.DefaultView(aintSelected(l))("EMail"))
                         If strFirstName <> "" Then strEmail = strEmail & strFirstName & ";"
                     Next
 

@@ -376,7 +376,7 @@ Partial Public Class clsControler
             End If
 
             Dim objGen As New DBConnector.clsGeneral()
-            strQ = objGen.DBValueToStr(dtContacts.Rows.Item(grdContacts.CurrentRowIndex).Item("URL"))
+            strQ = objGen.DBValueToStr(dtContacts.DefaultView.Item(grdContacts.CurrentRowIndex).Item("URL"))
             If strQ = "" Then
                 MessageBox.Show("This Contact does not have URL associated", "CardPhone", MessageBoxButtons.OK)
             Else

@@ -227,7 +227,7 @@ Partial Public Class clsControler
         If enmCurrentPanel = CurrentPanel.cpCalendar Then
             btnShowContacts_Click(sender, e)
         Else
-            btnShowContacts_Click(sender, e)
+            btnShowCalendar_Click(sender, e)
         End If
     End Sub
 
@@ -285,7 +285,7 @@ Partial Public Class clsControler
         For i As Integer = 0 To Me.CtlDataEntry1.Fields.Count - 1
             ctlCurrent = CtlDataEntry1.Fields.Item(i)
             ' The container is keyed by field name, with the field text as value.
-            objFields.Add(ctlCurrent.Field, ctlCurrent.Text)
+            objFields.Add(ctlCurrent.Text, ctlCurrent.Field)
         Next i
         objAddin.CurrentProperties = objFields
         objAddin.CurrentFieldsInView = objFieldsViewContainer

@@ -502,7 +502,6 @@
         Me.ctlCards.ImageList = Me.imlCards
         Me.ctlCards.Name = "ctlCards"
         Me.ctlCards.TabIndex = 16
-        Me.ctlCards.Visible = False
         '
         'imlCards
         '
