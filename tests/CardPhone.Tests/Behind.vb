@@ -17,13 +17,24 @@ Public Class Behind
     Public ReadOnly Folder As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
     Private ReadOnly strStartDir As String = Environment.CurrentDirectory
 
-    Public Sub New()
+    ''' <param name="setup">SQL run on the copied database before the start, e.g. a contact or a view.</param>
+    Public Sub New(ParamArray setup() As String)
         Dim strProgram As String = AppDomain.CurrentDomain.BaseDirectory
         For Each strFile As String In {"CardPhone.cpds", "Config.dbcon", "settings.ini", "calendar/Config.dbcon", "calendar/calendar.cpds", "addin/SampleAddin.ini", "SampleAddin.dll"}
             Directory.CreateDirectory(Path.GetDirectoryName(Path.Combine(Folder, strFile)))
             File.Copy(Path.Combine(strProgram, strFile), Path.Combine(Folder, strFile))
         Next
+        ' The stand-in takes a relative data source from the program's folder: the copies are named.
+        For Each strConfig As String In {"Config.dbcon", "calendar/Config.dbcon"}
+            strConfig = Path.Combine(Folder, strConfig)
+            File.WriteAllText(strConfig, File.ReadAllText(strConfig).Replace("<DataSource>", "<DataSource>" & Folder & "/"))
+        Next
         Environment.CurrentDirectory = Folder
+        CardPhone.mdlCardPhone.objConn = New DBConnector.clsDbConnector(Folder)
+        CardPhone.mdlCardPhone.objConn.Connect()
+        For Each strSql As String In setup
+            CardPhone.mdlCardPhone.objConn.ExecuteStatement(strSql)
+        Next
 
         Dim aliases As New Dictionary(Of String, String) From {{"ctlCalendar", "CalendarViewer2"}, {"mnuAddAppointments", "mnuAppointments_Add"}, {"mnuEditAppointments", "mnuAppointments_Edit"}, {"mnuDeleteAppointments", "mnuAppointments_Delete"}, {"mnuHelp_Open", "mnuHelp_Open_1"}}
         Item("frmContacts") = Form
@@ -35,8 +46,6 @@ Public Class Behind
         Form.pnlCalendar.Visible = False
         Item("strCurrentDir") = Folder
 
-        CardPhone.mdlCardPhone.objConn = New DBConnector.clsDbConnector(Folder)
-        CardPhone.mdlCardPhone.objConn.Connect()
         Item("objCards") = New CardPhone.clsCards
         Cards.Init(Form)
         Dim objAddin As New OMAddin.clsAddin
