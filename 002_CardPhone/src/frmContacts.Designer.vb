@@ -501,6 +501,7 @@
         '
         Me.ctlCards.ImageList = Me.imlCards
         Me.ctlCards.Name = "ctlCards"
+        Me.ctlCards.Dock = System.Windows.Forms.DockStyle.Fill
         Me.ctlCards.TabIndex = 16
         '
         'imlCards
@@ -654,7 +655,7 @@
         Me.pnlContacts.Controls.Add(Me.btnAdd)
         Me.pnlContacts.Controls.Add(Me.btnFind)
         Me.pnlContacts.Controls.Add(Me.pnlBar)
-        Me.pnlContacts.Dock = System.Windows.Forms.DockStyle.Left
+        Me.pnlContacts.Dock = System.Windows.Forms.DockStyle.Fill
         Me.pnlContacts.Location = New System.Drawing.Point(0, 0)
         Me.pnlContacts.Name = "pnlContacts"
         Me.pnlContacts.Size = New System.Drawing.Size(592, 358)
@@ -664,7 +665,7 @@
         '
         Me.pnlGrid.Controls.Add(Me.grdContacts)
         Me.pnlGrid.Controls.Add(Me.sptContacts)
-        Me.pnlGrid.Controls.Add(Me.pnlCalendar)
+        Me.pnlToolBar.Controls.Add(Me.pnlCalendar)
         Me.pnlGrid.Controls.Add(Me.ctlCards)
         Me.pnlGrid.Controls.Add(Me.btnEmail)
         Me.pnlGrid.Controls.Add(Me.btnURL)
@@ -832,7 +833,7 @@
         '
         Me.tbrAlpha.Cursor = System.Windows.Forms.Cursors.Hand
         Me.tbrAlpha.Location = New System.Drawing.Point(8, 0)
-        Me.tbrAlpha.Maximum = 26
+        Me.tbrAlpha.Maximum = 25
         Me.tbrAlpha.Name = "tbrAlpha"
         Me.tbrAlpha.Size = New System.Drawing.Size(80, 42)
         Me.tbrAlpha.TabIndex = 1
