@@ -184,11 +184,11 @@ Partial Public Class clsControler
 
             'load calendar control if not already loaded
             If ctlCalendar.WasLoaded = False Then
+                ' The sound file is applied only on the first load, so a later change to the
+                ' setting is not picked up here. It is set first, for the reminders loading shows.
+                ctlCalendar.ReminderSoundFile = objSettings.ReminderSoundFile
                 'load calendar control
                 ctlCalendar.LoadCalendar(strCurrentDir & "\calendar")
-                ' The sound file is applied only on the first load, so a later change to the
-                ' setting is not picked up here.
-                ctlCalendar.ReminderSoundFile = objSettings.ReminderSoundFile
             End If
 
             ' The docked panel brought to the front is laid out last, so the Fill panel takes the

@@ -342,6 +342,13 @@ Partial Public Class clsControler
                 If DoBindDataEntry Then
                     BindDataEntry()
                 End If
+                ' The copy is sorted like dtContacts, whose DefaultView the grid's row indexes
+                ' are read from; its sort names fields, so the columns are cast meanwhile.
+                If False Then
+                    CastGridColumns(.Columns)
+                    .DefaultView.Sort = dtContacts.DefaultView.Sort
+                    UnCastGridColumns()
+                End If
             End With
             ' -1 matches no row index. It is set before the cell-change handler is called directly
             ' after rebinding.

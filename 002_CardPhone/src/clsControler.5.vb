@@ -193,12 +193,8 @@ Partial Public Class clsControler
     '*****************************************************
     Private Sub objContact_OnClose(ByVal HasChanged As Boolean) Handles objContact.OnClose
         Dim lngRow As Long
-        Dim udsort As Object
 
         If HasChanged = True Then
-            ' Keeps the user's column sort so it can be put back after the grid is rebound.
-            udsort = grdContacts.DataSource.DefaultView.Sort
-
             If objContact.CurrentMode = clsContact.Mode.mdEdit Then
                 ' In edit mode the same row index is reselected after the rebind. A new contact
                 ' rebinds without keeping a position.
@@ -208,10 +204,9 @@ Partial Public Class clsControler
                 BindGrid(True)
             End If
 
-            grdContacts.DataSource.DefaultView.Sort = udsort
-
             If objContact.CurrentMode = clsContact.Mode.mdEdit Then
                 grdContacts.Focus()
+                grdContacts.UnSelect(grdContacts.CurrentRowIndex)
                 grdContacts.CurrentRowIndex = lngRow
                 grdContacts.Select(grdContacts.CurrentRowIndex)
             End If

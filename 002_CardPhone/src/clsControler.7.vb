@@ -97,6 +97,7 @@ Partial Public Class clsControler
         If dtContact.DefaultView.Count = 0 Then
             dtContact.DefaultView.RowFilter = ""
             dtContact.DefaultView.sort = ""
+            dtContacts.DefaultView.sort = ""
             ' UnCastGridColumns is called on both exit paths after CastGridColumns, including this
             ' early return.
             UnCastGridColumns()
@@ -455,6 +456,11 @@ Partial Public Class clsControler
                 Else
                     dtContacts.DefaultView.sort = strCurrentGridColumn & " ASC "
                 End If
+                ' The grid's copy takes the same direction (Mono's grid sorts ascending only), and
+                ' the entry panel shows the contact now on the current row.
+                grdContacts.DataSource.DefaultView.Sort = "[" & grdContacts.DataSource.columns(grdContacts.HitTest(e.X, e.Y).Column).columnName & "]" & dtContacts.DefaultView.sort.Substring(strCurrentGridColumn.Length)
+                intCurrentGridRow = -1
+                grdContacts_CurrentCellChanged(Nothing, Nothing)
             ElseIf grdContacts.HitTest(e.X, e.Y).Type = DataGrid.HitTestType.Cell Then
                 ' A cell click only records the column; the sort is left unchanged.
                 strCurrentGridColumn = GetFieldNameFromCaption(grdContacts.DataSource().columns(grdContacts.HitTest(e.X, e.Y).Column).columnName)
@@ -515,7 +521,7 @@ Partial Public Class clsControler
 
         Try
             ' No sync is done while the custom fields editor is open.
-            If objCustomFields.IsOpen = REFRESH_DATA Then Exit Sub
+            If objCustomFields IsNot Nothing AndAlso objCustomFields.IsOpen = REFRESH_DATA Then Exit Sub
 
             dgcContact = grdContacts
             ' Holds the grid row index, not a contact ID.

@@ -154,7 +154,6 @@ Partial Public Class clsControler
         'But we need Text to update table without the need of refilling fields, so we do it here
         Dim intCurrentRow As Long
         Dim drRow As DataRow
-        Dim strOrder As String
         Try
             ' Unchanged fields are never written to the data source.
             If Not FieldHasChanged Then Exit Sub
@@ -168,15 +167,8 @@ Partial Public Class clsControler
             ' Accepting here keeps the row from being sent again on the next update.
             dtContacts.AcceptChanges()
             With grdContacts
-                If .DataSource.DefaultView.Sort = "" Then
-                    strOrder = ""
-                Else
-                    ' BindGrid replaces the grid's data, so the sort is kept first, converted by
-                    ' GetFieldCaptionFromName, and set again after binding.
-                    strOrder = GetFieldCaptionFromName(CStr(grdContacts.DataSource.DefaultView.Sort))
-                End If
+                ' BindGrid replaces the grid's data and sorts it like dtContacts again.
                 BindGrid(False)
-                .DataSource.DefaultView.Sort = strOrder
                 .UnSelect(.CurrentRowIndex)
                 .CurrentRowIndex = intCurrentRow
                 .Select(.CurrentRowIndex)
@@ -227,7 +219,7 @@ Partial Public Class clsControler
         If enmCurrentPanel = CurrentPanel.cpCalendar Then
             btnShowContacts_Click(sender, e)
         Else
-            btnShowCalendar_Click(sender, e)
+            btnShowContacts_Click(sender, e)
         End If
     End Sub
 

@@ -48,6 +48,9 @@ Public Class clsNotes
             ' Setting the ID loads that contact's notes. It also records whether a Notes row
             ' exists, which decides between an insert and an update on save.
             m_lngContactID = Value
+            ' Mono drops the formatting of rich text given to a box that has no window yet (as
+            ' after each ShowDialog), so the window is made first.
+            Dim hndNotes As IntPtr = txtNotes.Handle
             rdData = objConn.ExecuteQueryStatement("select Notes from Notes where ContactID = " & m_lngContactID, False)
             If rdData.Read Then
                 blnIsNewContact = False

@@ -284,6 +284,7 @@
         '
         Me.mnuFile_PrintCalendar.Index = 1
         Me.mnuFile_PrintCalendar.Text = "Print Calendar"
+        Me.mnuFile_PrintCalendar.Visible = False
         '
         'mnuFile_Sync
         '
@@ -404,6 +405,7 @@
         Me.mnuAppointments.Index = 5
         Me.mnuAppointments.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuAppointments_Add, Me.mnuAppointments_Edit, Me.mnuAppointments_Delete})
         Me.mnuAppointments.Text = "A&ppointments"
+        Me.mnuAppointments.Visible = False
         '
         'mnuAppointments_Add
         '

@@ -55,6 +55,19 @@ Public Class GBLDataGrid
         End Set
     End Property
 
+    ''' <summary>
+    ''' -1 while the grid shows no rows, as on Windows; Mono's DataGrid answers 0 then.
+    ''' </summary>
+    Public Shadows Property CurrentRowIndex() As Integer
+        Get
+            If ListManager Is Nothing OrElse ListManager.Count = 0 Then Return -1
+            Return MyBase.CurrentRowIndex
+        End Get
+        Set(ByVal Value As Integer)
+            MyBase.CurrentRowIndex = Value
+        End Set
+    End Property
+
 #End Region
 
 End Class
