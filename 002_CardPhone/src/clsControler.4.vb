@@ -344,7 +344,7 @@ Partial Public Class clsControler
                 End If
                 ' The copy is sorted like dtContacts, whose DefaultView the grid's row indexes
                 ' are read from; its sort names fields, so the columns are cast meanwhile.
-                If False Then
+                If dtContacts.DefaultView.Sort <> "" Then
                     CastGridColumns(.Columns)
                     .DefaultView.Sort = dtContacts.DefaultView.Sort
                     UnCastGridColumns()

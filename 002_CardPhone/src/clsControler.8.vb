@@ -219,7 +219,7 @@ Partial Public Class clsControler
         If enmCurrentPanel = CurrentPanel.cpCalendar Then
             btnShowContacts_Click(sender, e)
         Else
-            btnShowContacts_Click(sender, e)
+            btnShowCalendar_Click(sender, e)
         End If
     End Sub
 
