@@ -252,7 +252,7 @@ Partial Public Class clsControler
 
             '** We need to validate if we're on the Contact panel or the Calendar.
             If enmCurrentPanel = CurrentPanel.cpContacts Then
-                GetData(ViewType.vtAll)
+                GetData(ViewType.vtPrivate)
 
                 BindGrid(True)
             Else

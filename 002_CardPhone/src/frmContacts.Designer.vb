@@ -607,7 +607,7 @@
         Me.grdContacts.AllowShowNotes = True
         Me.grdContacts.AllowSort = True
         Me.grdContacts.CheckBoxes = True
-        Me.grdContacts.ContextMenu = Nothing
+        Me.grdContacts.ContextMenu = Me.CMnuContact
         Me.grdContacts.Dock = System.Windows.Forms.DockStyle.Fill
         Me.grdContacts.GridTitle = ""
         Me.grdContacts.Location = New System.Drawing.Point(0, 0)

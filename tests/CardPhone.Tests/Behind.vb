@@ -110,7 +110,8 @@ Public Class Behind
     ''' <summary>Clicks a menu item or button of the main window.</summary>
     Public Sub Click(ByVal name As String)
         Dim c As Object = GetType(CardPhone.frmContacts).GetProperty(name, ANY).GetValue(Form)
-        If TypeOf c Is MenuItem Then CType(c, MenuItem).PerformClick() Else CType(c, Button).PerformClick()
+        ' Mono's PerformClick ignores a button of a window that is not shown, so its OnClick runs.
+        If TypeOf c Is MenuItem Then CType(c, MenuItem).PerformClick() Else GetType(Button).GetMethod("OnClick", ANY).Invoke(c, {EventArgs.Empty})
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
