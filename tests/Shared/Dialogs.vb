@@ -24,6 +24,8 @@ Public Class Dialogs
     End Sub
 
     Private Sub tmrPoll_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmrPoll.Tick
+        ' A window hidden to be shown again (a reused dialog) is answered again next time.
+        handled.RemoveWhere(Function(x) Not x.Visible)
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToArray()
             If f.Modal AndAlso f.Visible AndAlso handled.Add(f) Then
                 Dim field As FieldInfo = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
@@ -33,7 +35,14 @@ Public Class Dialogs
                 ' own Tick, and the answer may open further windows.
                 Dim modal As Form = f
                 f.BeginInvoke(New Action(Sub()
-                                             Dim result As DialogResult = handler(modal, text)
+                                             Dim result As DialogResult
+                                             Try
+                                                 result = handler(modal, text)
+                                             Catch ex As Exception
+                                                 ' The window is closed, so the test goes on to fail.
+                                                 Texts.Add(ex.Message)
+                                                 result = DialogResult.Cancel
+                                             End Try
                                              If result <> DialogResult.None Then modal.DialogResult = result
                                          End Sub))
             End If
