@@ -186,7 +186,7 @@ Public Class clsCards
 
             ' Clicking the tab that is already shown does nothing. Only a real change moves
             ' the grid and raises OnTabChange.
-            If tabPrevTab.Name <> CType(CType(ctlCards.SelectedTab, System.Windows.Forms.Control).Name, String) Then
+            If ctlForm.grdContacts.Parent IsNot ctlCards.SelectedTab Then
                 With ctlCards.SelectedTab
                     .Controls.AddRange(New System.Windows.Forms.Control() {Me.ctlForm.grdContacts})
                     .Controls.Item(0).Visible = True

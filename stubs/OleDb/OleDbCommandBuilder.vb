@@ -26,7 +26,9 @@ Namespace System.Data.OleDb
         End Function
 
         Protected Overrides Sub ApplyParameterInfo(ByVal parameter As DbParameter, ByVal datarow As DataRow, ByVal statementType As StatementType, ByVal whereClause As Boolean)
-            ' SQLite takes each value with its own type, so nothing more is set.
+            ' The builder reuses a parameter for another column when it rebuilds a row's
+            ' statement, so each value's own type is taken again.
+            parameter.ResetDbType()
         End Sub
 
         Protected Overrides Function GetParameterName(ByVal parameterOrdinal As Integer) As String
