@@ -24,16 +24,6 @@ Public Class CalendarJobsTests
         End Using
     End Function
 
-    ''' <summary>Answers a file window with that file name, any other with OK.</summary>
-    Private Shared Function FileAs(FileName As String) As Func(Of Form, String, DialogResult)
-        Return Function(f, t)
-            If f.GetType().Name <> "DialogForm" Then Return DialogResult.OK
-            f.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = FileName
-            f.Controls.OfType(Of Button)().First(Function(c) c.Text = "Save" OrElse c.Text = "Open").PerformClick()
-            Return DialogResult.None
-        End Function
-    End Function
-
     Private Shared Function Ctl(f As Form, Name As String) As Object
         Return f.Controls.Find(Name, True)(0)
     End Function
@@ -210,17 +200,17 @@ Public Class CalendarJobsTests
             b.Click("mnuView_Panel")
             Assert.Equal({"You must select an appointment first"}, Use(b, "mnuToolsExport_CFI", OK))
 
-            Assert.Equal({"Save As", "Export Completed"}, Use(b, "mnuToolsExport_Contacts", FileAs(strAll)))
-            Use(b, "mnuToolsImport_File", FileAs(strAll))
+            Assert.Equal({"Save As", "Export Completed"}, Use(b, "mnuToolsExport_Contacts", Dialogs.FileAs(strAll)))
+            Use(b, "mnuToolsImport_File", Dialogs.FileAs(strAll))
             Assert.Equal("Budget review,Budget review,Lunch,Lunch", Shown(b))
             b.Form.CalendarViewer2.FindAppointment("Subject = 'Lunch'")
-            Use(b, "mnuToolsExport_CFI", FileAs(strOne))
+            Use(b, "mnuToolsExport_CFI", Dialogs.FileAs(strOne))
             Assert.Equal({"AllDay,BackColor,DateBegin,DateEnd,Location,Reminder,Subject,Text,Type", String.Format("""False"",""Color [A=255, R=255, G=255, B=255]"",""{0}"",""{1}"",""Room 4"",""-1"",""Lunch"","""",""Business""", CStr(Date.Today.AddHours(12)), CStr(Date.Today.AddHours(12.5)))}, File.ReadAllLines(strOne))
 
-            Assert.Equal({"Save As"}, Use(b, "mnuTools_Backup", FileAs(strBackup)))
+            Assert.Equal({"Save As"}, Use(b, "mnuTools_Backup", Dialogs.FileAs(strBackup)))
             Insert(b, "Call", Date.Today.AddHours(15))
             b.Click("mnuView_All")
-            Assert.Equal({"Open"}, Use(b, "mnuTools_Restore", FileAs(strBackup)))
+            Assert.Equal({"Open"}, Use(b, "mnuTools_Restore", Dialogs.FileAs(strBackup)))
             Assert.Equal("Budget review,Budget review,Lunch,Lunch", Shown(b))
             Assert.Equal(strBackup, b.Form.CalendarViewer2.DBCONFilePath)
         End Using

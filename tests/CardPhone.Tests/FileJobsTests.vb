@@ -9,13 +9,8 @@ Public Class FileJobsTests
     ''' folder: Mono's own start (~/Desktop) is missing here.
     ''' </summary>
     Private Shared Function ClickWithFile(ByVal b As Behind, ByVal menu As String, ByVal file As String) As List(Of String)
-        Using d As New Dialogs(Function(f As Form, t As String) As DialogResult
-                                   If t.StartsWith("You must register") Then Return DialogResult.No
-                                   If f.GetType().Name <> "DialogForm" Then Return DialogResult.OK
-                                   f.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = file
-                                   f.Controls.OfType(Of Button)().First(Function(c) c.Text = "Save" OrElse c.Text = "Open").PerformClick()
-                                   Return DialogResult.None
-                               End Function)
+        Dim answer As Func(Of Form, String, DialogResult) = Dialogs.FileAs(file)
+        Using d As New Dialogs(Function(f, t) If(t.StartsWith("You must register"), DialogResult.No, answer(f, t)))
             For Each dlg As FileDialog In {b.Form.SaveFileDialog1, b.Form.OpenFileDialog1, b.Form.ctlFileDialog}
                 dlg.InitialDirectory = b.Folder
             Next

@@ -49,6 +49,16 @@ Public Class Dialogs
         Next
     End Sub
 
+    ''' <summary>Answers a file window as a user does (types the name, presses Save or Open), any other with OK.</summary>
+    Public Shared Function FileAs(ByVal fileName As String) As Func(Of Form, String, DialogResult)
+        Return Function(f, t)
+                   If f.GetType().Name <> "DialogForm" Then Return DialogResult.OK
+                   f.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = fileName
+                   f.Controls.OfType(Of Button)().First(Function(c) c.Text = "Save" OrElse c.Text = "Open").PerformClick()
+                   Return DialogResult.None
+               End Function
+    End Function
+
     Public Sub Dispose() Implements IDisposable.Dispose
         tmrPoll.Dispose()
     End Sub
