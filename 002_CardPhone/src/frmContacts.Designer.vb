@@ -656,7 +656,6 @@
         Me.pnlContacts.Controls.Add(Me.btnNext)
         Me.pnlContacts.Controls.Add(Me.btnAdd)
         Me.pnlContacts.Controls.Add(Me.btnFind)
-        Me.pnlContacts.Controls.Add(Me.pnlBar)
         Me.pnlContacts.Dock = System.Windows.Forms.DockStyle.Fill
         Me.pnlContacts.Location = New System.Drawing.Point(0, 0)
         Me.pnlContacts.Name = "pnlContacts"
@@ -880,7 +879,6 @@
         Me.btnShowContacts.Size = New System.Drawing.Size(43, 21)
         Me.btnShowContacts.TabIndex = 42
         Me.btnShowContacts.TabStop = False
-        Me.btnShowContacts.Visible = False
         '
         'btnShowCalendar
         '
@@ -891,7 +889,6 @@
         Me.btnShowCalendar.Size = New System.Drawing.Size(44, 21)
         Me.btnShowCalendar.TabIndex = 2
         Me.btnShowCalendar.TabStop = False
-        Me.btnShowCalendar.Visible = False
         '
         'pnlFields
         '
@@ -923,6 +920,7 @@
         '
         Me.pnlToolBar.Controls.Add(Me.pnlFields)
         Me.pnlToolBar.Controls.Add(Me.pnlContacts)
+        Me.pnlToolBar.Controls.Add(Me.pnlBar)
         Me.pnlToolBar.Dock = System.Windows.Forms.DockStyle.Fill
         Me.pnlToolBar.Location = New System.Drawing.Point(0, 0)
         Me.pnlToolBar.Name = "pnlToolBar"
