@@ -668,7 +668,6 @@
         Me.pnlGrid.Controls.Add(Me.sptContacts)
         Me.pnlToolBar.Controls.Add(Me.pnlCalendar)
         Me.pnlGrid.Controls.Add(Me.ctlCards)
-        Me.pnlGrid.Controls.Add(Me.btnEmail)
         Me.pnlGrid.Controls.Add(Me.btnURL)
         Me.pnlGrid.Controls.Add(Me.btnNotes)
         Me.pnlGrid.Dock = System.Windows.Forms.DockStyle.Fill
@@ -691,7 +690,7 @@
         '
         Me.btnEmail.BackColor = System.Drawing.SystemColors.Control
         Me.btnEmail.Image = CType(resources.GetObject("btnEmail.Image"), System.Drawing.Image)
-        Me.btnEmail.Location = New System.Drawing.Point(72, 64)
+        Me.btnEmail.Dock = System.Windows.Forms.DockStyle.Right
         Me.btnEmail.Name = "btnEmail"
         Me.btnEmail.Size = New System.Drawing.Size(16, 16)
         Me.btnEmail.TabIndex = 43
@@ -798,6 +797,7 @@
         Me.pnlBar.Controls.Add(Me.pnlAlpha)
         Me.pnlBar.Controls.Add(Me.btnShowContacts)
         Me.pnlBar.Controls.Add(Me.btnShowCalendar)
+        Me.pnlBar.Controls.Add(Me.btnEmail)
         Me.pnlBar.Dock = System.Windows.Forms.DockStyle.Top
         Me.pnlBar.DockPadding.All = 1
         Me.pnlBar.Location = New System.Drawing.Point(0, 0)
