@@ -131,23 +131,15 @@ Public Class clsContact
             CalvoRa.ExceptionHandler.ShowError("The contact could not be saved", "CardPhone")
             Exit Sub
         End Try
-        HideForm()
+        objContact.DialogResult = DialogResult.OK
         RaiseEvent OnClose(True)
     End Sub
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click, mnuSave.Click
         Save()
     End Sub
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click, mnuExit.Click
-        HideForm()
+        objContact.DialogResult = DialogResult.Cancel
         RaiseEvent OnClose(False)
-    End Sub
-    ''' <summary>
-    ''' Ends the dialog without closing it, so it can be shown again. DialogResult is cleared
-    ''' first: Mono keeps the last one of a reused dialog and would then raise Closed as well.
-    ''' </summary>
-    Private Sub HideForm()
-        objContact.DialogResult = DialogResult.None
-        objContact.Hide()
     End Sub
     ''' <summary>
     ''' Closing the window counts as a cancel. A dialog is only hidden when closed, so it is

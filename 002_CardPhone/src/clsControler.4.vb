@@ -178,6 +178,7 @@ Partial Public Class clsControler
                 With lblAlpha
                     .BringToFront()
                     .Height = 13
+                    .AutoSize = True
                     ' Example: panel height 260 with Maximum 25 spaces the labels 10 apart.
                     .Top = pnlAlpha.Height / (tbrAlpha.Maximum + 1) * intIndex
                     .Text = Chr(65 + intIndex)
@@ -607,6 +608,7 @@ Partial Public Class clsControler
                 ReDim Preserve strCaptions(intIndex)
                 strCaptions(intIndex) = CtlDataEntry1.Fields(intIndex).Caption
             Next
+            If objContact IsNot Nothing Then objContact.Form.Dispose()
             objContact = New clsContact
             objContact.Init(dsContacts, strFields, strCaptions)
             objContact.HelpNamespace = ctlHlp.HelpNamespace

@@ -52,6 +52,7 @@ Partial Public Class clsControler
                 astrCaption(lngCount) = New String(CtlDataEntry1.Fields(lngCount).Caption)
             Next
 
+            If objContact IsNot Nothing Then objContact.Form.Dispose()
             objContact = New clsContact
 
             objContact.Init(dsContacts, astrFields, astrCaption)
@@ -119,6 +120,7 @@ Partial Public Class clsControler
 
             If objNotes Is Nothing Then
                 objNotes = New clsNotes
+                objNotes.Init()
             End If
 
             ' Notes are deleted right away through the connection, before the contact rows are
@@ -375,6 +377,7 @@ Partial Public Class clsControler
         objAbout = New frmAbout
 
         objAbout.ShowDialog(frmContacts)
+        objAbout.Dispose()
     End Sub
 
     Private Sub objFieldsChooser_OnClose(ByVal WasSaved As Boolean, _

@@ -404,16 +404,16 @@ Partial Public Class clsControler
             Next
 
             e.HasMorePages = False
-            ' Row n of this page sits at y = 40 * (n + 1) + 54. With a 1100 high page and a top
-            ' margin of 100, lngHeight is 1000 and the cap is 930, so row 21 (y = 934) is the
-            ' first that does not fit.
+            ' Row n of this page sits at y = 40 * (n + 1) + 54 and ends 40 * (n + 2) below the
+            ' box's top, 14 less than y. With a 1100 high page and a top margin of 100, lngHeight
+            ' is 1000 and the cap is 930, so row 22 (y = 974) is the first that does not fit.
             For lngRowIndex = Index To dtContacts.Rows.Count - 1
                 lngHeight = CLng(40 * (lngRowIndex + 1 - Index) + 54)
                 'Draw the Rows Lines
                 g.DrawLine(New Pen(Color.Black), CSng(35), CSng(40 * (lngRowIndex + 1 - Index) + 35), CSng(lngRemainWid - 35), CSng(40 * (lngRowIndex + 1 - Index) + 35))
 
                 'Check if heigth is remain
-                If lngHeight > lngRowHeigth Then
+                If lngHeight - 14 > lngRowHeigth Then
                     e.HasMorePages = True
                     Exit For
                 End If

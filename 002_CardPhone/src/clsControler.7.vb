@@ -129,6 +129,8 @@ Partial Public Class clsControler
                 .CurrentRowIndex = intRowIndex
                 .Select(intRowIndex)
             End With
+            intCurrentGridRow = -1
+            grdContacts_CurrentCellChanged(Nothing, Nothing)
         Else
             MsgBox("No match contact was found", MsgBoxStyle.OKOnly + MsgBoxStyle.Exclamation, "Find")
         End If
@@ -438,6 +440,7 @@ Partial Public Class clsControler
         objFiles.Connection = objConn
         objFiles.Init(objCards.selectedCardID, objDisplayHeader, objDBHeader)
         objFiles.ShowDialog(Me.frmContacts)
+        objFiles.Dispose()
     End Sub
 
     Private Sub grdContacts_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles grdContacts.MouseUp
@@ -520,8 +523,9 @@ Partial Public Class clsControler
         Dim dgcContact As BriveVo.GBLDataGrid
 
         Try
-            ' No sync is done while the custom fields editor is open.
+            ' No sync is done while the custom fields editor or the contact window is open.
             If objCustomFields IsNot Nothing AndAlso objCustomFields.IsOpen = REFRESH_DATA Then Exit Sub
+            If objContact IsNot Nothing AndAlso objContact.Form.Visible Then Exit Sub
 
             dgcContact = grdContacts
             ' Holds the grid row index, not a contact ID.
@@ -537,9 +541,9 @@ Partial Public Class clsControler
 
             CType(dgcContact.DataSource, DataTable).DefaultView.sort = strSort
 
-            ' Expects the saved sort to have one wrapping character at each end, for example
-            ' "[Name]" gives Name.
-            dtContacts.DefaultView.sort = CStr(GetFieldNameFromCaption(strSort.Substring(1, strSort.Length - 2)))
+            ' The saved sort names a caption in brackets, with the direction after it, for
+            ' example "[First Name] DESC" gives FirstName DESC.
+            If strSort <> "" Then dtContacts.DefaultView.sort = CStr(GetFieldNameFromCaption(strSort.Substring(1, strSort.IndexOf("]") - 1))) & strSort.Substring(strSort.IndexOf("]") + 1)
 
             ' If the saved row is past the end of the reloaded rows, selection falls back to row
             ' 0. For example, row 7 was saved but only 5 rows remain.

@@ -59,6 +59,8 @@ Partial Public Class clsControler
                 ' The index returned by Find below is used as a grid row, so the grid's view must
                 ' sort exactly like dtContacts.DefaultView.
                 grdContacts.DataSource.DefaultView.sort = .DefaultView.Sort 'Keeping the datatable order
+                intCurrentGridRow = -1
+                grdContacts_CurrentCellChanged(Nothing, Nothing)
             'We look for the matching row
                 .DefaultView.RowFilter = strFieldName & " LIKE '" & Chr(Asc("Z") - tbrAlpha.Value) & "%'"
                 ' No entry starts with that letter, so the filter is cleared, the columns are

@@ -103,9 +103,9 @@ Public Class clsNotes
                 strSQL.Append("' where ContactID =" & m_lngContactID)
                 objConn.ExecuteStatement(strSQL, False)
             End If
-            ' The form is hidden only after the statement succeeds. On an error it stays open with
+            ' The form is closed only after the statement succeeds. On an error it stays open with
             ' the edits kept.
-            objNotes.Hide()
+            objNotes.DialogResult = DialogResult.OK
         Catch ex As Exception
             CalvoRa.ExceptionHandler.ShowError("Error while saving notes", "CardPhone")
         End Try
@@ -168,7 +168,7 @@ Public Class clsNotes
         End Try
     End Sub
     Private Sub btnCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCancel.Click
-        objNotes.Hide()
+        objNotes.DialogResult = DialogResult.Cancel
     End Sub
     ''' <summary>
     ''' Apply shows the dialog's choice on the selection while the dialog stays open.

@@ -66,6 +66,7 @@ Public Class clsPrintCSI
     End Sub
     Public Sub ShowDialog(ByVal Owner As IWin32Window)
         frmConfig.ShowDialog(Owner)
+        frmConfig.Dispose()
     End Sub
     Private Sub tbPrinting_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles tbPrinting.SelectedIndexChanged
         ' Leaving for the first tab clears the text, so the text is rebuilt from the chooser next

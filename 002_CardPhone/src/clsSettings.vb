@@ -265,11 +265,11 @@ Public Class clsSettings
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
         ' The form hides even if saving failed; IsAccesible reports the result.
         SaveSettings()
-        Me.objSettings.Hide()
+        Me.objSettings.DialogResult = Windows.Forms.DialogResult.OK
     End Sub
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
-        Me.objSettings.Hide()
+        Me.objSettings.DialogResult = Windows.Forms.DialogResult.Cancel
     End Sub
 
     ''' <summary>

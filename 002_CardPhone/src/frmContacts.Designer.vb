@@ -577,6 +577,10 @@
         '
         Me.SaveFileDialog1.InitialDirectory = "."
         '
+        'tmrCardSync
+        '
+        Me.tmrCardSync.Interval = 60000
+        '
         'DataGridTableStyle2
         '
         Me.DataGridTableStyle2.DataGrid = Nothing
@@ -649,31 +653,27 @@
         'pnlContacts
         '
         Me.pnlContacts.Controls.Add(Me.pnlGrid)
-        Me.pnlContacts.Controls.Add(Me.btnPrintContact)
-        Me.pnlContacts.Controls.Add(Me.btnExit)
-        Me.pnlContacts.Controls.Add(Me.btnDelete)
-        Me.pnlContacts.Controls.Add(Me.btnEdit)
-        Me.pnlContacts.Controls.Add(Me.btnNext)
-        Me.pnlContacts.Controls.Add(Me.btnAdd)
+        Me.pnlContacts.Controls.Add(Me.tbrAlpha)
+        Me.pnlContacts.Controls.Add(Me.pnlAlpha)
         Me.pnlContacts.Controls.Add(Me.btnFind)
         Me.pnlContacts.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.pnlContacts.Location = New System.Drawing.Point(0, 0)
+        Me.pnlContacts.DockPadding.Left = 65
+        Me.pnlContacts.Location = New System.Drawing.Point(0, 23)
         Me.pnlContacts.Name = "pnlContacts"
-        Me.pnlContacts.Size = New System.Drawing.Size(592, 358)
+        Me.pnlContacts.Size = New System.Drawing.Size(592, 383)
         Me.pnlContacts.TabIndex = 45
         '
         'pnlGrid
         '
         Me.pnlGrid.Controls.Add(Me.grdContacts)
         Me.pnlGrid.Controls.Add(Me.sptContacts)
-        Me.pnlToolBar.Controls.Add(Me.pnlCalendar)
         Me.pnlGrid.Controls.Add(Me.ctlCards)
         Me.pnlGrid.Controls.Add(Me.btnURL)
         Me.pnlGrid.Controls.Add(Me.btnNotes)
         Me.pnlGrid.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.pnlGrid.Location = New System.Drawing.Point(0, 23)
+        Me.pnlGrid.Location = New System.Drawing.Point(65, 0)
         Me.pnlGrid.Name = "pnlGrid"
-        Me.pnlGrid.Size = New System.Drawing.Size(592, 335)
+        Me.pnlGrid.Size = New System.Drawing.Size(527, 383)
         Me.pnlGrid.TabIndex = 45
         '
         'sptContacts
@@ -721,7 +721,7 @@
         '
         Me.btnPrintContact.ForeColor = System.Drawing.SystemColors.ControlText
         Me.btnPrintContact.Image = CType(resources.GetObject("btnPrintContact.Image"), System.Drawing.Image)
-        Me.btnPrintContact.Location = New System.Drawing.Point(0, 0)
+        Me.btnPrintContact.Dock = System.Windows.Forms.DockStyle.Left
         Me.btnPrintContact.Name = "btnPrintContact"
         Me.btnPrintContact.Size = New System.Drawing.Size(23, 23)
         Me.btnPrintContact.TabIndex = 59
@@ -731,7 +731,7 @@
         'btnExit
         '
         Me.btnExit.Image = CType(resources.GetObject("btnExit.Image"), System.Drawing.Image)
-        Me.btnExit.Location = New System.Drawing.Point(104, 0)
+        Me.btnExit.Dock = System.Windows.Forms.DockStyle.Left
         Me.btnExit.Name = "btnExit"
         Me.btnExit.Size = New System.Drawing.Size(23, 23)
         Me.btnExit.TabIndex = 56
@@ -741,7 +741,7 @@
         'btnDelete
         '
         Me.btnDelete.Image = CType(resources.GetObject("btnDelete.Image"), System.Drawing.Image)
-        Me.btnDelete.Location = New System.Drawing.Point(80, 0)
+        Me.btnDelete.Dock = System.Windows.Forms.DockStyle.Left
         Me.btnDelete.Name = "btnDelete"
         Me.btnDelete.Size = New System.Drawing.Size(23, 23)
         Me.btnDelete.TabIndex = 53
@@ -751,7 +751,7 @@
         'btnEdit
         '
         Me.btnEdit.Image = CType(resources.GetObject("btnEdit.Image"), System.Drawing.Image)
-        Me.btnEdit.Location = New System.Drawing.Point(56, 0)
+        Me.btnEdit.Dock = System.Windows.Forms.DockStyle.Left
         Me.btnEdit.Name = "btnEdit"
         Me.btnEdit.Size = New System.Drawing.Size(23, 23)
         Me.btnEdit.TabIndex = 51
@@ -762,9 +762,10 @@
         '
         Me.btnNext.Image = CType(resources.GetObject("btnNext.Image"), System.Drawing.Image)
         Me.btnNext.ImageAlign = System.Drawing.ContentAlignment.TopCenter
-        Me.btnNext.Location = New System.Drawing.Point(32, 0)
+        Me.btnNext.Dock = System.Windows.Forms.DockStyle.Left
+        Me.btnNext.Location = New System.Drawing.Point(72, 2)
         Me.btnNext.Name = "btnNext"
-        Me.btnNext.Size = New System.Drawing.Size(23, 23)
+        Me.btnNext.Size = New System.Drawing.Size(36, 17)
         Me.btnNext.TabIndex = 50
         Me.btnNext.TabStop = False
         Me.btnNext.Text = "Next"
@@ -773,7 +774,7 @@
         'btnAdd
         '
         Me.btnAdd.Image = CType(resources.GetObject("btnAdd.Image"), System.Drawing.Image)
-        Me.btnAdd.Location = New System.Drawing.Point(8, 0)
+        Me.btnAdd.Dock = System.Windows.Forms.DockStyle.Left
         Me.btnAdd.Name = "btnAdd"
         Me.btnAdd.Size = New System.Drawing.Size(23, 23)
         Me.btnAdd.TabIndex = 48
@@ -794,7 +795,11 @@
         'pnlBar
         '
         Me.pnlBar.Controls.Add(Me.pnlRecords)
-        Me.pnlBar.Controls.Add(Me.pnlAlpha)
+        Me.pnlBar.Controls.Add(Me.btnExit)
+        Me.pnlBar.Controls.Add(Me.btnPrintContact)
+        Me.pnlBar.Controls.Add(Me.btnDelete)
+        Me.pnlBar.Controls.Add(Me.btnEdit)
+        Me.pnlBar.Controls.Add(Me.btnAdd)
         Me.pnlBar.Controls.Add(Me.btnShowContacts)
         Me.pnlBar.Controls.Add(Me.btnShowCalendar)
         Me.pnlBar.Controls.Add(Me.btnEmail)
@@ -811,32 +816,35 @@
         Me.pnlRecords.BackgroundImage = CType(resources.GetObject("pnlRecords.BackgroundImage"), System.Drawing.Image)
         Me.pnlRecords.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.pnlRecords.Controls.Add(Me.btnLast)
-        Me.pnlRecords.Controls.Add(Me.tbrAlpha)
+        Me.pnlRecords.Controls.Add(Me.btnNext)
+        Me.pnlRecords.Controls.Add(Me.btnPrev)
+        Me.pnlRecords.Controls.Add(Me.btnFirst)
         Me.pnlRecords.Dock = System.Windows.Forms.DockStyle.Left
         Me.pnlRecords.DockPadding.Top = 2
-        Me.pnlRecords.Location = New System.Drawing.Point(72, 1)
+        Me.pnlRecords.Location = New System.Drawing.Point(116, 1)
         Me.pnlRecords.Name = "pnlRecords"
-        Me.pnlRecords.Size = New System.Drawing.Size(432, 21)
+        Me.pnlRecords.Size = New System.Drawing.Size(148, 21)
         Me.pnlRecords.TabIndex = 8
         '
         'btnLast
         '
         Me.btnLast.Cursor = System.Windows.Forms.Cursors.Default
-        Me.btnLast.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.btnLast.Dock = System.Windows.Forms.DockStyle.Left
         Me.btnLast.Image = CType(resources.GetObject("btnLast.Image"), System.Drawing.Image)
         Me.btnLast.ImageAlign = System.Drawing.ContentAlignment.TopLeft
-        Me.btnLast.Location = New System.Drawing.Point(337, 2)
+        Me.btnLast.Location = New System.Drawing.Point(108, 2)
         Me.btnLast.Name = "btnLast"
-        Me.btnLast.Size = New System.Drawing.Size(90, 17)
+        Me.btnLast.Size = New System.Drawing.Size(36, 17)
         Me.btnLast.TabIndex = 5
         '
         'tbrAlpha
         '
         Me.tbrAlpha.Cursor = System.Windows.Forms.Cursors.Hand
-        Me.tbrAlpha.Location = New System.Drawing.Point(8, 0)
+        Me.tbrAlpha.Location = New System.Drawing.Point(20, 0)
         Me.tbrAlpha.Maximum = 25
         Me.tbrAlpha.Name = "tbrAlpha"
-        Me.tbrAlpha.Size = New System.Drawing.Size(80, 42)
+        Me.tbrAlpha.Orientation = System.Windows.Forms.Orientation.Vertical
+        Me.tbrAlpha.Size = New System.Drawing.Size(45, 383)
         Me.tbrAlpha.TabIndex = 1
         '
         'pnlAlpha
@@ -844,18 +852,16 @@
         Me.pnlAlpha.BackColor = System.Drawing.SystemColors.Window
         Me.pnlAlpha.BackgroundImage = CType(resources.GetObject("pnlAlpha.BackgroundImage"), System.Drawing.Image)
         Me.pnlAlpha.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
-        Me.pnlAlpha.Controls.Add(Me.btnFirst)
-        Me.pnlAlpha.Controls.Add(Me.btnPrev)
-        Me.pnlAlpha.Dock = System.Windows.Forms.DockStyle.Left
-        Me.pnlAlpha.Location = New System.Drawing.Point(0, 1)
+        Me.pnlAlpha.Location = New System.Drawing.Point(0, 6)
         Me.pnlAlpha.Name = "pnlAlpha"
-        Me.pnlAlpha.Size = New System.Drawing.Size(72, 21)
+        Me.pnlAlpha.Size = New System.Drawing.Size(20, 371)
         Me.pnlAlpha.TabIndex = 41
         '
         'btnFirst
         '
         Me.btnFirst.Cursor = System.Windows.Forms.Cursors.Default
         Me.btnFirst.Image = CType(resources.GetObject("btnFirst.Image"), System.Drawing.Image)
+        Me.btnFirst.Dock = System.Windows.Forms.DockStyle.Left
         Me.btnFirst.Location = New System.Drawing.Point(0, 2)
         Me.btnFirst.Name = "btnFirst"
         Me.btnFirst.Size = New System.Drawing.Size(36, 17)
@@ -865,6 +871,7 @@
         '
         Me.btnPrev.Cursor = System.Windows.Forms.Cursors.Default
         Me.btnPrev.Image = CType(resources.GetObject("btnPrev.Image"), System.Drawing.Image)
+        Me.btnPrev.Dock = System.Windows.Forms.DockStyle.Left
         Me.btnPrev.Location = New System.Drawing.Point(36, 2)
         Me.btnPrev.Name = "btnPrev"
         Me.btnPrev.Size = New System.Drawing.Size(36, 17)
@@ -894,7 +901,7 @@
         '
         Me.pnlFields.Controls.Add(Me.CtlDataEntry1)
         Me.pnlFields.Dock = System.Windows.Forms.DockStyle.Bottom
-        Me.pnlFields.Location = New System.Drawing.Point(0, 224)
+        Me.pnlFields.Location = New System.Drawing.Point(0, 406)
         Me.pnlFields.Name = "pnlFields"
         Me.pnlFields.Size = New System.Drawing.Size(592, 134)
         Me.pnlFields.TabIndex = 58
@@ -918,19 +925,20 @@
         '
         'pnlToolBar
         '
-        Me.pnlToolBar.Controls.Add(Me.pnlFields)
         Me.pnlToolBar.Controls.Add(Me.pnlContacts)
+        Me.pnlToolBar.Controls.Add(Me.pnlFields)
         Me.pnlToolBar.Controls.Add(Me.pnlBar)
+        Me.pnlToolBar.Controls.Add(Me.pnlCalendar)
         Me.pnlToolBar.Dock = System.Windows.Forms.DockStyle.Fill
         Me.pnlToolBar.Location = New System.Drawing.Point(0, 0)
         Me.pnlToolBar.Name = "pnlToolBar"
-        Me.pnlToolBar.Size = New System.Drawing.Size(592, 358)
+        Me.pnlToolBar.Size = New System.Drawing.Size(592, 540)
         Me.pnlToolBar.TabIndex = 46
         '
         'frmContacts
         '
         Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
-        Me.ClientSize = New System.Drawing.Size(592, 358)
+        Me.ClientSize = New System.Drawing.Size(592, 540)
         Me.Controls.Add(Me.pnlToolBar)
         Me.Controls.Add(Me.AxInet1)
         Me.KeyPreview = True

@@ -110,13 +110,13 @@ Public Class clsCustomFields
     End Sub
     Private Sub btnSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSave.Click
         m_blnIsOpen = False
-        Me.objCustomFields.Hide()
+        Me.objCustomFields.DialogResult = DialogResult.OK
         ' Edits stay as pending row changes, and nothing here accepts them.
         RaiseEvent OnClose(True)
     End Sub
     Private Sub btnCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         m_blnIsOpen = False
-        Me.objCustomFields.Hide()
+        Me.objCustomFields.DialogResult = DialogResult.Cancel
         RaiseEvent OnClose(False)
         ' This runs after the OnClose handlers, so they still see the edited values. It reverts
         ' every pending change in the table, not just the captions.

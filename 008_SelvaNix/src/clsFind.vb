@@ -23,6 +23,7 @@ Public Class clsFind
 
     Public Overloads Sub Show(ByVal owner As IWin32Window)
         objFind.ShowDialog(owner)
+        objFind.Dispose()
     End Sub
 
     '// Return the find string and a list of fields as defined in the control

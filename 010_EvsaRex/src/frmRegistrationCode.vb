@@ -53,7 +53,7 @@ Public Class frmRegistrationCode
                     objReg.WriteKey("SOFTWARE\JaldeNex\CardPhone", ClsRegistry.MainKey.HKEY_LOCAL_MACHINE, RegistrationDetails.TIMES_KEY, objSecure.Encrypt("57", "PELLETEC", 1911))
 
                     MsgBox("Thank you for registering the software", MsgBoxStyle.OkOnly, "Register")
-                    Me.Hide()
+                    Me.DialogResult = Windows.Forms.DialogResult.OK
 
                     RaiseEvent onRegisterSoftware()
                 Else

@@ -192,6 +192,7 @@ Public Class AppointmentSchedular
     End Sub
     Public Sub Show(ByVal owner As System.Windows.Forms.IWin32Window)
         objfrmAppointment.ShowDialog(owner)
+        objfrmAppointment.Dispose()
     End Sub
 #End Region
 #Region " Private Methods - "

@@ -217,6 +217,7 @@ Public Class Recurrence
     ''' </summary>
     Public Sub ShowDialog(ByVal owner As IWin32Window)
         Me.objfrmRecurrence.ShowDialog(owner)
+        Me.objfrmRecurrence.Dispose()
     End Sub
 
 #End Region

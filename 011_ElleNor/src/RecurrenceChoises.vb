@@ -73,6 +73,7 @@ Public Class RecurrenceChoises
     Public Sub Show(ByVal owner As System.Windows.Forms.IWin32Window)
 
         objfrmRecurrenceChoises.ShowDialog(owner)
+        objfrmRecurrenceChoises.Dispose()
 
     End Sub
 

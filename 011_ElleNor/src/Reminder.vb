@@ -70,6 +70,7 @@ Public Class Reminder
     Public Sub Show()
         ' Blocks until the form closes.
         objReminder.ShowDialog(Nothing)
+        objReminder.Dispose()
     End Sub
     ''' <summary>
     ''' Must run before Appointment or Show, because it creates the form and wires the controls they

@@ -5,8 +5,8 @@ Imports System.Reflection
 ''' The main window behind the licence check, on copies of the shipped files in a folder of its
 ''' own: what clsControler.Init(form) does before it calls Init() (the form's controls handed to
 ''' the controller's WithEvents members of the same names, a few under the names Init(form) uses),
-''' then the steps Init() runs after ValidateRegistration. The form is not shown: its Load starts
-''' the licence check.
+''' then the steps Init() runs after ValidateRegistration. The form's Load starts the licence
+''' check: the form is not shown, or shown with its Load detached.
 ''' </summary>
 Public Class Behind
     Implements IDisposable
@@ -19,6 +19,11 @@ Public Class Behind
 
     ''' <param name="setup">SQL run on the copied database before the start, e.g. a contact or a view.</param>
     Public Sub New(ParamArray setup() As String)
+        Me.New(False, setup)
+    End Sub
+
+    ''' <param name="shown">Shows the window first, so the steps run on its laid-out controls as they do in Load.</param>
+    Public Sub New(ByVal shown As Boolean, ParamArray setup() As String)
         Dim strProgram As String = AppDomain.CurrentDomain.BaseDirectory
         For Each strFile As String In {"CardPhone.cpds", "Config.dbcon", "settings.ini", "calendar/Config.dbcon", "calendar/calendar.cpds", "addin/SampleAddin.ini", "SampleAddin.dll"}
             Directory.CreateDirectory(Path.GetDirectoryName(Path.Combine(Folder, strFile)))
@@ -36,6 +41,10 @@ Public Class Behind
             CardPhone.mdlCardPhone.objConn.ExecuteStatement(strSql)
         Next
 
+        If shown Then
+            GetType(Form).GetEvent("Load").RemoveEventHandler(Form, [Delegate].CreateDelegate(GetType(EventHandler), Form, GetType(CardPhone.frmContacts).GetMethod("frmContacts_Load", ANY)))
+            Form.Show()
+        End If
         Dim aliases As New Dictionary(Of String, String) From {{"ctlCalendar", "CalendarViewer2"}, {"mnuAddAppointments", "mnuAppointments_Add"}, {"mnuEditAppointments", "mnuAppointments_Edit"}, {"mnuDeleteAppointments", "mnuAppointments_Delete"}, {"mnuHelp_Open", "mnuHelp_Open_1"}}
         Item("frmContacts") = Form
         Item("tmrCalendar") = New Timers.Timer(60000)

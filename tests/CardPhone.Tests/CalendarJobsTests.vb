@@ -6,6 +6,8 @@ Imports Xunit
 Public Class CalendarJobsTests
     Private Const ANY As BindingFlags = BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic
     Private Shared ReadOnly OK As Func(Of Form, String, DialogResult) = Function(f, t) DialogResult.OK
+    ''' <summary>The windows Use answered.</summary>
+    Private Shared ReadOnly Answered As New List(Of Form)
 
     ''' <summary>
     ''' Clicks a menu item or button of the main window, answering its windows (one the answer
@@ -13,6 +15,7 @@ Public Class CalendarJobsTests
     ''' </summary>
     Private Shared Function Use(b As Behind, Name As String, Answer As Func(Of Form, String, DialogResult)) As List(Of String)
         Using d As New Dialogs(Function(f, t)
+            Answered.Add(f)
             Try
                 Return Answer(f, t)
             Catch ex As Exception
@@ -103,6 +106,7 @@ Public Class CalendarJobsTests
     <Fact>
     Public Sub J21_AppointmentsMenuAndToolbarAddEditAndDeleteASharedColouredSeries()
         Using b As New Behind
+            Answered.Clear()
             Dim dteBegin As Date = Date.Today.AddDays(3).AddHours(9)
             Dim drRow As DataRow
             b.Click("mnuView_Panel")
@@ -135,12 +139,21 @@ Public Class CalendarJobsTests
             Use(b, "mnuAppointments_Delete", Function(f, t) Choose(f, "rbnOccurrence"))
             Assert.Equal(dteBegin, CDate(Rows(b, "SELECT DateBegin FROM recurrenceexceptions WHERE RecurrenceID = ?", drRow("RecurrenceID")).Rows(0)(0)))
             Assert.Equal(1, Rows(b, "SELECT * FROM appointments").Rows.Count)
+
+            ' Each window is disposed when done with, not left to the finalizer thread.
+            Assert.Equal({"frmScheduleAppoitment", "frmRecurrence", "frmRecurrenceChoises", "frmScheduleAppoitment", "frmRecurrenceChoises"}, Answered.Select(Function(f) f.Name))
+            Assert.True(Answered.All(Function(f) f.IsDisposed))
+            GC.Collect()
+            GC.WaitForPendingFinalizers()
+            b.Form.CalendarViewer2.FindAppointment("Subject = 'Daily standup'")
+            Assert.Equal("Daily standup", b.Form.CalendarViewer2.SelectedAppointment.Subject)
         End Using
     End Sub
 
     <Fact>
     Public Sub J22_DueAppointmentPopsItsReminderWithTheSettingsSoundWhenTheCalendarOpens()
         Using b As New Behind
+            Answered.Clear()
             Dim strSound As String = Path.Combine(b.Folder, "ding.wav"), strIni As String = Path.Combine(b.Folder, "settings.ini")
             Dim strShown As String = Nothing, blnPlayed As Boolean
             Insert(b, "Pay rent", Date.Today.AddMinutes(Math.Floor((Now - Date.Today).TotalMinutes) + 10), Environment.UserName, 15)
@@ -158,6 +171,7 @@ Public Class CalendarJobsTests
                 If Not blnPlayed Then objWriter.Kill()
             End Using
             Assert.Equal("Pay rent", strShown)
+            Assert.True(Answered.Single().IsDisposed)
             Assert.True(blnPlayed)
             Assert.Equal(0, CInt(Rows(b, "SELECT Reminder FROM appointments").Rows(0)(0)))
         End Using

@@ -30,6 +30,11 @@ Public Class CardJobsTests
         Return w
     End Function
 
+    ''' <summary>The auto-sync timer falls due.</summary>
+    Private Shared Sub Tick(ByVal b As Behind)
+        GetType(Timer).GetMethod("OnTick", ANY).Invoke(b.Cards.CardTimer, {EventArgs.Empty})
+    End Sub
+
     Private Shared Sub ClickTab(ByVal b As Behind, ByVal index As Integer)
         b.Form.ctlCards.SelectedIndex = index
         GetType(Control).GetMethod("OnClick", ANY).Invoke(b.Form.ctlCards, {EventArgs.Empty})
@@ -47,7 +52,7 @@ Public Class CardJobsTests
 
             ' Another user adds a contact to the shared card; the auto-sync tick shows it.
             CardPhone.mdlCardPhone.objConn.ExecuteStatement("INSERT INTO Contacts (Owner, CardID, FirstName) VALUES ('ALL', 2, 'Bob')")
-            GetType(Timer).GetMethod("OnTick", ANY).Invoke(b.Cards.CardTimer, {EventArgs.Empty})
+            Tick(b)
             Assert.Equal({"Bob|||"}, b.GridRows())
 
             ClickTab(b, 0)
@@ -71,6 +76,36 @@ Public Class CardJobsTests
     End Sub
 
     <Fact>
+    Public Sub J8_AutoSyncKeepsTheSelectedRowAndLeavesAnOpenContactWindowAlone()
+        Using b As New Behind(True, "UPDATE Cards SET AutoSync = 1", "INSERT INTO Contacts (Owner, CardID, FirstName) VALUES ('ALL', 1, 'Ann'), ('ALL', 1, 'Bob')")
+            b.Click("btnNext")
+            Tick(b)
+            Assert.Equal(1, b.Form.grdContacts.CurrentRowIndex)
+            Assert.Equal("Bob", b.Form.CtlDataEntry1.Fields(0).Text)
+            ' Sorted Z to A by a header click, the list keeps its order and the panel its row.
+            ContactJobsTests.ClickHeader(b, 0)
+            ContactJobsTests.ClickHeader(b, 0)
+            b.Click("btnNext")
+            Tick(b)
+            Assert.Equal({"Bob|||", "Ann|||"}, b.GridRows())
+            Assert.Equal(1, b.Form.grdContacts.CurrentRowIndex)
+            Assert.Equal("Ann", b.Form.CtlDataEntry1.Fields(0).Text)
+            Using d As New Dialogs(Function(f As Form, t As String) As DialogResult
+                                       If Not TypeOf f Is CardPhone.frmContact Then Return DialogResult.OK
+                                       CType(f, CardPhone.frmContact).CtlDataEntry1.Fields(0).Text = "Cy"
+                                       Tick(b)
+                                       CType(f, CardPhone.frmContact).btnSave.PerformClick()
+                                       ' Closed by the save, else by Cancel.
+                                       Return If(f.DialogResult = DialogResult.None, DialogResult.Cancel, DialogResult.None)
+                                   End Function)
+                b.Click("mnuContact_Add")
+                Assert.Equal({"Contact"}, d.Texts)
+            End Using
+            Assert.Equal({"Ann", "Bob", "Cy"}, Db("SELECT FirstName FROM Contacts ORDER BY ID"))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub J8_WizardNeedsFieldsAndNameAndTheLastCardStays()
         Using b As New Behind, d As New Dialogs(DialogResult.OK)
             b.Click("mnuCards_Add")
@@ -85,7 +120,7 @@ Public Class CardJobsTests
 
     <Fact>
     Public Sub J9_RenameACustomFieldsCaption()
-        Using b As New Behind
+        Using b As New Behind(True)
             Using d As New Dialogs(Function(f As Form, t As String) As DialogResult
                                        CType(Member(f, "lstFields"), ListBox).SelectedItem = "CustomField2"
                                        CType(f, EvviTo.frmCustomFields).CtlField.Text = "Birthday"
@@ -95,13 +130,14 @@ Public Class CardJobsTests
                 b.Click("mnuTools_Fields")
                 Assert.Equal({"Contact Fields"}, d.Texts)
             End Using
+            Assert.True(b.Form.Enabled)
             Assert.Equal({"Custom Field 1", "Birthday", "Custom Field 3", "Custom Field 4"}, Db("SELECT FieldCaption FROM Fields WHERE FieldName LIKE 'CustomField%' ORDER BY ID"))
         End Using
     End Sub
 
     <Fact>
     Public Sub J10_SettingsAreSavedToTheIniAndApplied()
-        Using b As New Behind
+        Using b As New Behind(True)
             Using d As New Dialogs(Function(f As Form, t As String) As DialogResult
                                        Dim frm As CardPhone.frmSettings = Application.OpenForms.OfType(Of CardPhone.frmSettings)().Single()
                                        If f IsNot frm Then
@@ -118,6 +154,7 @@ Public Class CardJobsTests
                                    End Function)
                 b.Click("mnuTools_Settings")
             End Using
+            Assert.True(b.Form.Enabled)
             Dim astrIni() As String = File.ReadAllLines(Path.Combine(b.Folder, "settings.ini"))
             For Each strLine As String In {"GridRowColor=" & Color.Red.ToArgb, "DefaultMail=me@example.com", "SMTPServer=mail.example.com:25", "MapType=1", "ReminderSound=ding.wav"}
                 Assert.Contains(strLine, astrIni)
@@ -185,18 +222,22 @@ Public Class CardJobsTests
     End Sub
 
     <Fact>
-    Public Sub J11_ContactsListRunsOnToASecondPageAndTheNextJobStartsAtTheTop()
-        Using b As New Behind("INSERT INTO Contacts (Owner, CardID, FirstName) VALUES " & String.Join(",", Enumerable.Range(1, 25).Select(Function(i) "('ALL', 1, 'N" & i & "')")))
+    Public Sub J11_ContactsListFitsOnePageOrRunsOnToASecondAndTheNextJobStartsAtTheTop()
+        Dim Contacts = Function(intFrom As Integer, intTo As Integer) "INSERT INTO Contacts (Owner, CardID, FirstName) VALUES " & String.Join(",", Enumerable.Range(intFrom, intTo - intFrom + 1).Select(Function(i) "('ALL', 1, 'N" & i & "')"))
+        Using b As New Behind(Contacts(1, 3))
             Dim ps As New Printing.PageSettings With {.PaperSize = New Printing.PaperSize("Letter", 850, 1100)}
             b.Form.PrintDocument1.DocumentName = "CardPhone - Contacts List"
             Using bmp As New Bitmap(850, 1100), g As Graphics = Graphics.FromImage(bmp)
-                Dim ablnMore As New List(Of Boolean)
-                For intPage As Integer = 1 To 3
-                    Dim e As New Printing.PrintPageEventArgs(g, New Rectangle(100, 100, 650, 900), New Rectangle(0, 0, 850, 1100), ps)
-                    b.Run("PrintDocument1_PrintPage", b.Form.PrintDocument1, e)
-                    ablnMore.Add(e.HasMorePages)
-                Next
-                Assert.Equal({True, False, True}, ablnMore)
+                ' Prints one page; True when more pages follow.
+                Dim MorePages = Function() As Boolean
+                                    Dim e As New Printing.PrintPageEventArgs(g, New Rectangle(100, 100, 650, 900), New Rectangle(0, 0, 850, 1100), ps)
+                                    b.Run("PrintDocument1_PrintPage", b.Form.PrintDocument1, e)
+                                    Return e.HasMorePages
+                                End Function
+                Assert.False(MorePages())
+                CardPhone.mdlCardPhone.objConn.ExecuteStatement(Contacts(4, 25))
+                b.Click("mnuFile_Sync")
+                Assert.Equal({True, False, True}, {MorePages(), MorePages(), MorePages()})
             End Using
         End Using
     End Sub

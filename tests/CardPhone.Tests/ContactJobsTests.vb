@@ -5,14 +5,23 @@ Imports Xunit
 Public Class ContactJobsTests
 
     ''' <summary>
-    ''' The main window with just the given contacts, each "First Last Phone [Owner Card]" (shared,
-    ''' card 1 by default).
+    ''' The shown main window with just the given contacts, each "First Last Phone [Owner Card]"
+    ''' (shared, card 1 by default).
     ''' </summary>
     Private Shared Function Open(ByVal ParamArray contacts() As String) As Behind
         Dim sql = contacts.Select(Function(c) String.Format("insert into Contacts (FirstName, LastName, BusinessPhone, Owner, CardID) values ('{0}', '{1}', '{2}', '{3}', {4})", (c & " ALL 1").Split(" "c)))
-        Dim b As New Behind({"delete from Contacts", "delete from Notes"}.Concat(sql).ToArray())
-        Dim h As IntPtr = b.Form.grdContacts.Handle   ' the window is not shown: its grid needs a handle
-        Return b
+        Return New Behind(True, {"delete from Contacts", "delete from Notes"}.Concat(sql).ToArray())
+    End Function
+
+    ''' <summary>The control a mouse click at the centre of c reaches: the deepest visible child there.</summary>
+    Private Shared Function HitAtCentre(ByVal c As Control) As Control
+        Dim ptScreen As Point = c.PointToScreen(New Point(c.Width \ 2, c.Height \ 2))
+        Dim at As Control = c.FindForm(), child As Control = at
+        Do While child IsNot Nothing
+            at = child
+            child = at.GetChildAtPoint(at.PointToClient(ptScreen), GetChildAtPointSkip.Invisible)
+        Loop
+        Return at
     End Function
 
     Private Shared Function Db(ByVal sql As String) As String()
@@ -38,7 +47,7 @@ Public Class ContactJobsTests
     End Sub
 
     ''' <summary>A mouse click on the header of grid column i.</summary>
-    Private Shared Sub ClickHeader(ByVal b As Behind, ByVal i As Integer)
+    Friend Shared Sub ClickHeader(ByVal b As Behind, ByVal i As Integer)
         Dim g As DataGrid = b.Form.grdContacts
         Application.DoEvents()   ' the grid lays out its new columns, as between two clicks
         Dim p As Point = (From x In Enumerable.Range(0, g.Width) From y In Enumerable.Range(0, 60)
@@ -91,10 +100,21 @@ Public Class ContactJobsTests
     End Sub
 
     <Fact>
-    Public Sub J3_LetterLinksAToZJumpToTheFirstContactOfTheLetter()
+    Public Sub J3_ButtonsAndTheAToZBarShowAndTheLettersJumpToTheFirstContactOfTheLetter()
         Using b As Behind = Open("Zoe Adams 555", "amy Brown 666", "Mike Cole 777")
             Dim links = b.Form.pnlAlpha.Controls.OfType(Of LinkLabel).ToList()
             Assert.Equal("ABCDEFGHIJKLMNOPQRSTUVWXYZ", String.Concat(links.Select(Function(l) l.Text)))
+            For Each c As Control In {b.Form.btnAdd, b.Form.btnEdit, b.Form.btnDelete, b.Form.btnPrintContact, b.Form.btnExit, b.Form.btnFirst, b.Form.btnPrev, b.Form.btnNext, b.Form.btnLast, b.Form.tbrAlpha, links(12)}
+                Assert.Same(c, HitAtCentre(c))
+            Next
+            ' "A" sorts the list with amy on the row that was current: the panel follows.
+            Raise(links(0), "OnClick", EventArgs.Empty)
+            Assert.Equal("Record # 1 out of 3: amy Brown", Panel(b))
+            ' A press on the bar level with the top of "M".
+            Dim intY As Integer = b.Form.tbrAlpha.PointToClient(links(12).PointToScreen(Point.Empty)).Y + 1
+            Raise(b.Form.tbrAlpha, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 5, intY, 0))
+            Assert.Equal("Record # 2 out of 3: Mike Cole", Panel(b))
+            b.Click("btnFirst")
             Raise(links(12), "OnClick", EventArgs.Empty)
             Assert.Equal("Record # 2 out of 3: Mike Cole", Panel(b))
             Raise(links(23), "OnClick", EventArgs.Empty)
@@ -106,14 +126,21 @@ Public Class ContactJobsTests
     <Fact>
     Public Sub J4_AddEditDeleteAContactFromMenuToolbarAndContextMenu()
         Using b As Behind = Open("Zoe Adams 555")
-            Using d As New Dialogs(Fill(False, "Ann", "Lee", "123"))
+            Dim frmFirst As Form = Nothing
+            Using d As New Dialogs(Function(f, t)
+                                       frmFirst = f
+                                       Return Fill(False, "Ann", "Lee", "123")(f, t)
+                                   End Function)
                 b.Click("mnuContact_Add")
             End Using
+            Assert.True(b.Form.Enabled)
             Assert.Equal({"Zoe|Adams|555|ALL", "Ann|Lee|123|" & EvmeDor.clsGeneral.GetLoggedOnUser()}, Db("select FirstName, LastName, BusinessPhone, Owner from Contacts"))
+            b.Click("mnuView_All")   ' a reload: the next contact window is a new one
             b.Click("btnLast")
             Using d As New Dialogs(Fill(True, "Ann", "Lee-Ray"))
                 b.Click("btnEdit")
             End Using
+            Assert.True(frmFirst.IsDisposed)
             Assert.Equal({"Zoe|Adams|555|ALL", "Ann|Lee-Ray|123|ALL"}, Db("select FirstName, LastName, BusinessPhone, Owner from Contacts"))
             Assert.Equal("Record # 2 out of 2: Ann Lee-Ray", Panel(b))
             Using d As New Dialogs(DialogResult.OK)
@@ -166,7 +193,7 @@ Public Class ContactJobsTests
 
     <Fact>
     Public Sub J5_NotesKeepTheirBoldTextPerContactAndGoWithTheContact()
-        Using b As Behind = Open("Zoe Adams 555", "amy Brown 666")
+        Using b As Behind = Open("Zoe Adams 555", "amy Brown 666", "Old Gone 1")
             Dim seen As New List(Of String)
             Dim notes As Func(Of Form, String, DialogResult) =
                 Function(f, text)
@@ -184,9 +211,16 @@ Public Class ContactJobsTests
                     n.btnSave.PerformClick()
                     Return DialogResult.None
                 End Function
+            ' A delete first makes the notes editor, to delete the contact's notes.
+            b.Click("btnLast")
+            Using d As New Dialogs(DialogResult.OK)
+                b.Click("mnuContact_Delete")
+            End Using
+            b.Click("btnFirst")
             Using d As New Dialogs(notes)   ' one Dialogs per opening: the notes window is reused
                 b.Click("mnuContact_Notes")
             End Using
+            Assert.True(b.Form.Enabled)
             b.Click("btnNext")
             Using d As New Dialogs(notes)
                 b.Click("btnNotes")
@@ -217,6 +251,11 @@ Public Class ContactJobsTests
     <Fact>
     Public Sub J6_FindSelectsTheFirstMatchOrSaysNoneMatched()
         Using b As Behind = Open("Zoe Cole 555", "amy Brown 666", "Mike Adams 777")
+            ' Found on the row that was current: the panel follows.
+            Using d As New Dialogs(Find(0, "amy"))
+                b.Click("mnuView_Find")
+            End Using
+            Assert.Equal("Record # 1 out of 3: amy Brown", Panel(b))
             Using d As New Dialogs(Find(1, "Br"))
                 b.Click("mnuView_Find")
             End Using
