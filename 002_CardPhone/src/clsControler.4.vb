@@ -339,6 +339,10 @@ Partial Public Class clsControler
 
                 grdContacts.SuspendLayout()
                 grdContacts.DataSource = dt
+                ' Mono's grid keeps the old rows' selection: the new rows start unselected.
+                For intIndex = 0 To .Rows.Count - 1
+                    grdContacts.UnSelect(intIndex)
+                Next
                 grdContacts.ResumeLayout(True)
                 If DoBindDataEntry Then
                     BindDataEntry()

@@ -183,6 +183,8 @@ Partial Public Class clsControler
                 ' The settings chosen in the dialog are copied back, so the next print starts from
                 ' them.
                 PrintDocument1.PrinterSettings = PrintDialog1.PrinterSettings
+                ' A preview leaves its own controller on the document (Mono): the pages go to the printer.
+                PrintDocument1.PrintController = New Printing.StandardPrintController
                 PrintDocument1.Print()
             End If
         Catch ex As Exception

@@ -101,6 +101,9 @@ Partial Public Class clsControler
             ' UnCastGridColumns is called on both exit paths after CastGridColumns, including this
             ' early return.
             UnCastGridColumns()
+            ' The grid is unsorted again: the panel shows its current contact.
+            intCurrentGridRow = -1
+            grdContacts_CurrentCellChanged(Nothing, Nothing)
             MsgBox("No match contact was found", MsgBoxStyle.OKOnly + MsgBoxStyle.Exclamation, "Find")
             Exit Sub
         End If

@@ -198,6 +198,8 @@ Public Class clsPrintCSI
         End If
     End Sub
     Private Sub btnPrint_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnPrint.Click
+        ' The preview tab leaves its own controller on the document (Mono): the pages go to the printer.
+        objPrintDocument.PrintController = New Printing.StandardPrintController
         objPrintDocument.Print()
     End Sub
 End Class

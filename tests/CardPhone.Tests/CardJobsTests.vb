@@ -179,7 +179,7 @@ Public Class CardJobsTests
     <Fact>
     Public Sub J11_SupplierPrintRunnerPreviewsTheChosenFields()
         Using b As New Behind("INSERT INTO Contacts (Owner, CardID, FirstName, LastName, BusinessPhone) VALUES ('ALL', 1, 'Ann', 'Lee', '555')")
-            Dim strText As String = Nothing, sngZoom As Single, objError As Exception = Nothing
+            Dim strText As String = Nothing, sngZoom As Single, objError As Exception = Nothing, objController As Printing.PrintController = Nothing
             Using d As New Dialogs(Function(f As Form, t As String) As DialogResult
                                        If Not TypeOf f Is CardPhone.frmFieldsPrintPreview Then Return DialogResult.OK
                                        Dim frm As CardPhone.frmFieldsPrintPreview = f
@@ -188,11 +188,13 @@ Public Class CardJobsTests
                                        strText = frm.txtData.Text
                                        frm.TabControl1.SelectedIndex = 2
                                        sngZoom = frm.PrintPreviewControl1.Zoom
+                                       frm.PrintPreviewControl1.Refresh()   ' the preview draws the document first
                                        Try
                                            frm.btnPrint.PerformClick()
                                        Catch ex As Exception
                                            objError = ex
                                        End Try
+                                       objController = frm.PrintPreviewControl1.Document.PrintController
                                        Return DialogResult.Cancel
                                    End Function)
                 b.Click("mnuFile_Print_CSI")
@@ -201,12 +203,22 @@ Public Class CardJobsTests
             Assert.Equal("Ann Lee" & vbCrLf & "555", strText)
             Assert.Equal(0.5F, sngZoom)
             Assert.IsType(Of Printing.InvalidPrinterException)(objError)
+            Assert.IsType(Of Printing.StandardPrintController)(objController)
         End Using
     End Sub
 
     <Fact>
     Public Sub J11_PrintRunnersOpenThePrintDialogForTheirDocument()
         Using b As New Behind
+            ' Print Calendar's preview draws PrintDocument1 first; the prints still reach the printer.
+            b.Click("mnuView_Panel")
+            Using d As New Dialogs(Function(f As Form, t As String) As DialogResult
+                                       If TypeOf f Is PrintPreviewDialog Then f.Controls.OfType(Of PrintPreviewControl)().Single().Refresh()
+                                       Return DialogResult.OK
+                                   End Function)
+                b.Click("mnuFile_PrintCalendar")
+            End Using
+            b.Click("mnuView_Panel")
             For Each astrCase As String() In {({"mnuFile_Print_Contacts", "CardPhone - Contacts List"}), ({"mnuFile_Print_CFI", "CardPhone - Contact Full Info"}), ({"btnPrintContact", "CardPhone - Contact Full Info"})}
                 Dim strDocument As String = Nothing
                 Using d As New Dialogs(Function(f As Form, t As String) As DialogResult
@@ -215,6 +227,7 @@ Public Class CardJobsTests
                                        End Function)
                     b.Click(astrCase(0))
                     Assert.Equal({"Print", "Error: Please check that your priner works properly."}, d.Texts)
+                    Assert.IsType(Of Printing.StandardPrintController)(b.Form.PrintDocument1.PrintController)
                 End Using
                 Assert.Equal(astrCase(1), strDocument)
             Next

@@ -56,6 +56,13 @@ Public Class ContactJobsTests
         Raise(g, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, p.X, p.Y, 0))
     End Sub
 
+    ''' <summary>A mouse click on row i of the grid, as a user picks a contact.</summary>
+    Private Shared Sub ClickRow(ByVal b As Behind, ByVal i As Integer)
+        Dim r As Rectangle = b.Form.grdContacts.GetCellBounds(i, 0)
+        Raise(b.Form.grdContacts, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, r.X + 5, r.Y + 5, 0))
+        Raise(b.Form.grdContacts, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, r.X + 5, r.Y + 5, 0))
+    End Sub
+
     ''' <summary>Fills the contact window's first fields and its Shared box, then saves.</summary>
     Private Shared Function Fill(ByVal blnShared As Boolean, ByVal ParamArray values() As String) As Func(Of Form, String, DialogResult)
         Return Function(f, text)
@@ -149,6 +156,19 @@ Public Class ContactJobsTests
             End Using
             Assert.Equal({"Zoe"}, Db("select FirstName from Contacts"))
             Assert.Equal("Zoe", Names(b))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub J4_DeleteRightAfterADeleteRemovesOnlyTheCurrentContact()
+        Using b As Behind = Open("Zoe A 1", "Bob B 2", "Mia C 3", "Alan D 4", "Carl E 5", "Pam F 6", "Other Card 7 ALL 2")
+            ClickRow(b, 4)
+            Using d As New Dialogs(DialogResult.OK)
+                b.Click("btnDelete")
+                b.Click("btnDelete")
+                Assert.Equal({"Are you sure you want to delete this contact?", "Are you sure you want to delete this contact?"}, d.Texts)
+            End Using
+            Assert.Equal({"Bob", "Mia", "Alan", "Pam", "Other"}, Db("select FirstName from Contacts"))
         End Using
     End Sub
 
@@ -265,6 +285,8 @@ Public Class ContactJobsTests
                 b.Click("btnFind")
                 Assert.Equal({"Find", "No match contact was found"}, d.Texts)
             End Using
+            Assert.Equal("Zoe,amy,Mike", Names(b))
+            Assert.Equal("Record # 1 out of 3: Zoe Cole", Panel(b))
             b.Click("btnLast")
             Assert.Equal("Record # 3 out of 3: Mike Adams", Panel(b))
         End Using
