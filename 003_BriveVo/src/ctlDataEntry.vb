@@ -108,7 +108,7 @@ Public Class ctlDataEntry
 
     Overloads Property Count() As Integer
         Get
-            Return Controls.Count
+            Return pnlFields.Controls.Count
         End Get
         Set(ByVal Value As Integer)
 

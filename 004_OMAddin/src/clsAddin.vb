@@ -69,11 +69,11 @@ Public Class clsAddin
 				strClass = objINI.GetSectionString("Object", "ClassName")
 				strType = objINI.GetSectionString("Object", "Type")
 				If strType = "2" Then
-					CreateComInstanceFrom((objINI.GetSectionString("Object", "Name")), strClass)
+					objReturn = CreateComInstanceFrom((objINI.GetSectionString("Object", "Name")), strClass)
 				ElseIf strType = "1" Then
 					objReturn = CreateInstanceFrom(objINI.GetSectionString("Object", "Name"), strClass)
 				Else
-					Exit For
+					Continue For
 				End If
 
 				strCaption = objINI.GetSectionString("Menu", "Caption")

@@ -221,10 +221,9 @@ Public Class clsDataFields
     ''' <remarks></remarks>
     Public Function MoveNext() As Boolean Implements System.Collections.IEnumerator.MoveNext
         Try
-            '' /3 because each field is stored 3 separate times
-            '' once with its index once with its key and once with its text value
+            '' each field is stored under its index, its key and (when it differs) its text value
             lngCurrentItem = lngCurrentItem + 1
-            If lngCurrentItem < (hshFields.Count / 3) Then
+            If hshFields.ContainsKey(lngCurrentItem) Then
                 Return True
             Else
                 Return False

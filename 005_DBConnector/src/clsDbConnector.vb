@@ -103,7 +103,7 @@ Public Class clsDbConnector
         Dim xmlDoc As New XmlDocument
 
         Try
-            If dbconPath.IndexOf("Config.dbcon") > 0 Then
+            If dbconPath.IndexOf("Config.dbcon") > -1 Then
                 xmlDoc.Load(dbconPath)
             Else
                 xmlDoc.Load(dbconPath & "/Config.dbcon")
@@ -311,6 +311,10 @@ Public Class clsDbConnector
         Try
 
             Dim objCmd As New OleDb.OleDbCommand(SqlToExcecute, objConn)
+
+            If Not IsNothing(m_objTrans) Then
+                objCmd.Transaction = m_objTrans
+            End If
 
             If IsStoredProcedure Then
                 objCmd.CommandType = CommandType.StoredProcedure

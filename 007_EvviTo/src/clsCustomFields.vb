@@ -106,7 +106,7 @@ Public Class clsCustomFields
     End Sub
     Private Sub ctlField_TextChange(ByVal Text As String, ByVal Field As String) Handles ctlField.TextChange
         ' Every keystroke is written straight into the row.
-        dvFields.Item(Me.lstFields.SelectedIndex).Row.Item(Me.m_strFieldCaption) = Text
+        If Me.lstFields.SelectedIndex > -1 Then dvFields.Item(Me.lstFields.SelectedIndex).Row.Item(Me.m_strFieldCaption) = Text
     End Sub
     Private Sub btnSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSave.Click
         m_blnIsOpen = False

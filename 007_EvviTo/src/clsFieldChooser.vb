@@ -23,6 +23,7 @@ Public Class clsFieldChooser
     Public Sub Init(ByVal AvailibleContainer As clsContainer, ByVal SelectedContainer As clsContainer)
         Dim Count As Integer
         Try
+            If objFieldChooser IsNot Nothing Then objFieldChooser.Dispose()
             objFieldChooser = New frmFieldChooser
             With objFieldChooser
                 Me.ctlChooser = .CtlChooser1

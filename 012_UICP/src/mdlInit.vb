@@ -19,8 +19,8 @@ Module mdlInit
 
         pro = New Process
 
-        ' The whole command line is passed as the arguments.
-        Process.Start("http://www.vendor-site.example/admin/RemoveCardPhone.aspx", command)
+        ' The whole command line goes to the page as its query string.
+        Process.Start("http://www.vendor-site.example/admin/RemoveCardPhone.aspx?" & Uri.EscapeDataString(command))
 
     End Sub
 

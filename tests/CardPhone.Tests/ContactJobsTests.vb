@@ -188,6 +188,7 @@ Public Class ContactJobsTests
     <Fact>
     Public Sub J4_PanelFieldSavesOnLosingFocusAndSortedListStaysInStep()
         Using b As Behind = Open("Zoe Adams 555", "amy Brown 666", "Mike Cole 777")
+            Assert.Equal(b.Form.CtlDataEntry1.Fields.Count, b.Form.CtlDataEntry1.Count)
             ClickHeader(b, 0)
             b.Click("btnLast")
             Dim txt = b.Form.CtlDataEntry1.Fields(2).Controls.Find("txtField", True)(0)

@@ -23,12 +23,20 @@ Public Class AddinTests
                                                objAddin.CurrentProperties = objFields
                                                objAddin.CurrentFieldsInView = New EvmeDor.clsContainer
                                            End Sub
-        ' The program runs in its own folder, where the INI's Name (the add-in file) is found.
+        ' The program runs in its own folder, where the INI's Name (the add-in file) is found. Files
+        ' that are no add-in, listed before or after the INI, leave it loaded.
+        Dim strAddins As String = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())
+        IO.Directory.CreateDirectory(strAddins)
+        IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "addin", "SampleAddin.ini"), IO.Path.Combine(strAddins, "SampleAddin.ini"))
+        For Each strOther As String In {"readme.txt", "notes.txt", "old.bak"}
+            IO.File.WriteAllText(IO.Path.Combine(strAddins, strOther), "not an add-in")
+        Next
         Try
             Environment.CurrentDirectory = AppDomain.CurrentDomain.BaseDirectory
-            objAddin.LoadAddIns(IO.Path.Combine(Environment.CurrentDirectory, "addin"), mnuContacts)
+            objAddin.LoadAddIns(strAddins, mnuContacts)
         Finally
             Environment.CurrentDirectory = strDir
+            IO.Directory.Delete(strAddins, True)
         End Try
 
         Dim mnuItem As MenuItem = mnuContacts.MenuItems(5).MenuItems.Cast(Of MenuItem)().Single()

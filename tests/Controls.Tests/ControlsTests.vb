@@ -115,6 +115,14 @@ Public Class ControlsTests
             Assert.Equal(If(strButton = "btnSave", "Mobile", "Custom 2"), dt.Rows(1)("FieldCaption"))
             f.Close()
         Next
+
+        ' With no fields nothing is selected: a caption typed then changes no row.
+        Dim objNone As New EvviTo.clsCustomFields
+        objNone.Init(New DataTable("Fields").DefaultView)
+        objNone.Show(Nothing, False)
+        Dim frmNone As Form = OpenForm("frmCustomFields")
+        Find(Of BriveVo.ctlField)(frmNone, "CtlField").Text = "Mobile"
+        frmNone.Close()
     End Sub
 
     <Fact>

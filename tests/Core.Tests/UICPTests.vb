@@ -10,17 +10,19 @@ Public Class UICPTests
     <Fact>
     Public Sub OpensRemovalPageOnlyWithTypeInCommandLine()
         Dim dir As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
-        Dim opener As String = Path.Combine(dir, "http:/www.vendor-site.example/admin/RemoveCardPhone.aspx")
+        ' The page's address carries UICP's command line as its query string.
+        Dim query As String = Uri.EscapeDataString(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "UICP.exe") & " /Type=2")
+        Dim opener As String = Path.Combine(dir, "http:/www.vendor-site.example/admin/RemoveCardPhone.aspx?" & query)
         Dim record As String = Path.Combine(dir, "opened.txt")
         Directory.CreateDirectory(Path.GetDirectoryName(opener))
-        File.WriteAllText(opener, "#!/bin/sh" & vbLf & "echo ""$@"" >> '" & record & "'" & vbLf)
+        File.WriteAllText(opener, "#!/bin/sh" & vbLf & "echo ""$0"" >> '" & record & "'" & vbLf)
         Process.Start("chmod", "+x """ & opener & """").WaitForExit()
 
         Assert.Equal(0, RunUICP(dir, "/Remove"))
         Assert.False(File.Exists(record))
 
         Assert.Equal(0, RunUICP(dir, "/Type=2"))
-        Assert.Contains("UICP.exe /Type=2", File.ReadAllText(record))
+        Assert.Contains("RemoveCardPhone.aspx?" & query, File.ReadAllText(record))
         Directory.Delete(dir, True)
     End Sub
 

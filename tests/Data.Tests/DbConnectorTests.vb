@@ -47,6 +47,18 @@ Public Class DbConnectorTests
             Assert.Equal("txtEMail", objFields.Text("EMail"))
             Assert.Equal("CustomField4", objFields.Name("txtCustomField4"))
         End Using
+
+        ' Fields whose text is their own name are stored under two keys, and are enumerated too.
+        objConn.ExecuteStatement("Insert Into Fields(FieldName,FieldCaption,FieldText,FieldType) values('Notes1','Notes 1','Notes1',2),('Notes2','Notes 2','Notes2',2),('Notes3','Notes 3','Notes3',2)")
+        Using objFields As New clsDataFields(strDir)
+            Dim intCount As Integer = 0
+            objFields.Fill()
+            objFields.Reset()
+            Do While objFields.MoveNext()
+                intCount += 1
+            Loop
+            Assert.Equal(23, intCount)
+        End Using
     End Sub
 
     <Fact>

@@ -516,7 +516,9 @@ namespace CalleRa
 		/// </summary>
 		private void BtnFontOK_Click(object sender, System.EventArgs e)
 		{
-			//Copy the chosen Font and close the Form
+			//Copy the chosen Font and close the Form; a style the family lacks keeps the form open
+			try
+			{
 			if(this.LstFontStyles.SelectedItem.ToString().Equals("Regular"))
 				fSetFont = new System.Drawing.Font(this.LstFontList.SelectedItem.ToString(),Convert.ToInt32(this.LstFontSizeList.SelectedItem),System.Drawing.FontStyle.Regular);
 			else if(this.LstFontStyles.SelectedItem.ToString().Equals("Italic"))
@@ -527,6 +529,12 @@ namespace CalleRa
 				fSetFont = new System.Drawing.Font(this.LstFontList.SelectedItem.ToString(),Convert.ToInt32(this.LstFontSizeList.SelectedItem),System.Drawing.FontStyle.Underline);
 			else
 				fSetFont = new System.Drawing.Font(this.LstFontList.SelectedItem.ToString(),Convert.ToInt32(this.LstFontSizeList.SelectedItem),System.Drawing.FontStyle.Strikeout);
+			}
+			catch
+			{
+				LblSample.Text = " Invalid Font Properties";
+				return;
+			}
 			// fSetFont is built from the list selections, not from the text boxes. Neither button
 			// sets DialogResult. After Cancel, fSetFont keeps its previous value, which is null on
 			// a newly created dialog.

@@ -265,9 +265,9 @@ namespace QuickMail
 					strEmailAddress = LstUserNames.SelectedValue.ToString();
 				}
 			}
-			// A ';' goes in only when the box already has text. Adding "c@x" to "a@x;b@x" gives
-			// "a@x;b@x;c@x".
-			if(txtAddRecipientsTo.Text.Equals(string.Empty))
+			// A ';' goes in only when the box already has text and a name is selected. Adding "c@x"
+			// to "a@x;b@x" gives "a@x;b@x;c@x".
+			if(txtAddRecipientsTo.Text.Equals(string.Empty) || strEmailAddress.Equals(string.Empty))
 				txtAddRecipientsTo.Text = txtAddRecipientsTo.Text + strEmailAddress;
 			else
 				txtAddRecipientsTo.Text = txtAddRecipientsTo.Text + ";" + strEmailAddress;
@@ -318,7 +318,7 @@ namespace QuickMail
 					strEmailAddress = LstUserNames.SelectedValue.ToString();
 				}
 			}
-			if(txtAddRecipientsCc.Text.Equals(string.Empty))
+			if(txtAddRecipientsCc.Text.Equals(string.Empty) || strEmailAddress.Equals(string.Empty))
 				txtAddRecipientsCc.Text = txtAddRecipientsCc.Text + strEmailAddress;
 			else
 				txtAddRecipientsCc.Text = txtAddRecipientsCc.Text + ";" + strEmailAddress;
@@ -355,7 +355,7 @@ namespace QuickMail
 					strEmailAddress = LstUserNames.SelectedValue.ToString();
 				}
 			}
-			if(txtAddRecipientsBcc.Text.Equals(string.Empty))
+			if(txtAddRecipientsBcc.Text.Equals(string.Empty) || strEmailAddress.Equals(string.Empty))
 				txtAddRecipientsBcc.Text = txtAddRecipientsBcc.Text + strEmailAddress;
 			else
 				txtAddRecipientsBcc.Text = txtAddRecipientsBcc.Text + ";" + strEmailAddress;
