@@ -233,6 +233,7 @@ Public Class clsDbConnector
             Dim objds As New System.Data.DataSet("DBConnectorDS")
             If Not IsNothing(m_objTrans) Then
                 objDataAdp = New System.Data.OleDb.OleDbDataAdapter(SQLString, m_objTrans.Connection)
+                objDataAdp.SelectCommand.Transaction = m_objTrans
             Else
                 objDataAdp = New System.Data.OleDb.OleDbDataAdapter(SQLString, objConn)
             End If
