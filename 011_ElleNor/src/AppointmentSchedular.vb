@@ -73,11 +73,12 @@ Public Class AppointmentSchedular
 
                 ' Minutes 15 to 45 round to the half-hour slot, so 14:20 gives index 29
                 ' (14:30). Minutes above 45 round up to the next hour, so 9:50 gives index 20
-                ' (10:00). Exactly 45 matches this first branch.
+                ' (10:00), but past 23:45 it stays on the last slot (23:30). Exactly 45 matches
+                ' this first branch.
                 If .DateEnd.Minute >= 15 And .DateEnd.Minute <= 45 Then
                     cmbEndTime.SelectedIndex = cmbEndTime.SelectedIndex + 1
                 ElseIf .DateEnd.Minute >= 45 Then
-                    cmbEndTime.SelectedIndex = cmbEndTime.SelectedIndex + 2
+                    cmbEndTime.SelectedIndex = Math.Min(cmbEndTime.SelectedIndex + 2, cmbEndTime.Items.Count - 1)
                 End If
 
                 cmbStartTime.SelectedIndex = .DateBegin.Hour * 2
@@ -85,7 +86,7 @@ Public Class AppointmentSchedular
                 If .DateBegin.Minute >= 15 And .DateBegin.Minute <= 45 Then
                     cmbStartTime.SelectedIndex = cmbStartTime.SelectedIndex + 1
                 ElseIf .DateBegin.Minute >= 45 Then
-                    cmbStartTime.SelectedIndex = cmbStartTime.SelectedIndex + 2
+                    cmbStartTime.SelectedIndex = Math.Min(cmbStartTime.SelectedIndex + 2, cmbStartTime.Items.Count - 1)
                 End If
 
                 ' An owner of "ALL" marks a shared appointment. DoSave writes either "ALL" or
@@ -197,10 +198,10 @@ Public Class AppointmentSchedular
 #End Region
 #Region " Private Methods - "
     Private Function IsValid() As Boolean
-        If dteEndDate.Value < dteStartDate.Value Then
+        If dteEndDate.Value.Date < dteStartDate.Value.Date Then
             MsgBox("End Date cannot be before Start Date", MsgBoxStyle.Exclamation, CALENDAR)
             Return False
-        ElseIf dteEndDate.Value = dteStartDate.Value AndAlso cmbEndTime.SelectedIndex <= cmbStartTime.SelectedIndex Then
+        ElseIf dteEndDate.Value.Date = dteStartDate.Value.Date AndAlso cmbEndTime.SelectedIndex <= cmbStartTime.SelectedIndex Then
             MsgBox("End Date cannot be before Start Date", MsgBoxStyle.Exclamation, CALENDAR)
             Return False
         ElseIf txtSubject.Text.Trim = "" Then

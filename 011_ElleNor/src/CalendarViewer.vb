@@ -636,9 +636,8 @@ Public Class CalendarViewer
     End Sub
 
     ''' <summary>
-    ''' Arms the reminders of the appointments that begin within a day, since ActivateReminder counts
-    ''' at most one day ahead; tmrReminders arms the later ones as they come near. A past occurrence
-    ''' of a series is not reminded.
+    ''' Arms the reminders of the appointments that begin within a day; tmrReminders arms the later
+    ''' ones as they come near. A past occurrence of a series is not reminded.
     ''' </summary>
     Private Sub ArmReminders()
         For Each objApp As Calendar.Appointment In GetAppointmentsBetween(Date.Today, Now.AddDays(1))

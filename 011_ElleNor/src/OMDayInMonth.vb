@@ -71,7 +71,9 @@ Public Class OMDayInMonth
         Dim br2 As New SolidBrush(lblDate.ForeColor)
 
         ' Only the label's visible width and height are kept; the position is replaced below.
-        Dim bndPos As RectangleF = lblDate.CreateGraphics.VisibleClipBounds
+        Dim gDate As Graphics = lblDate.CreateGraphics
+        Dim bndPos As RectangleF = gDate.VisibleClipBounds
+        gDate.Dispose()
 
         If XMargin > -1 Then
             bndPos = New RectangleF(XMargin, e.MarginBounds.Y + Me.Location.Y, bndPos.Width, bndPos.Height)
@@ -92,8 +94,11 @@ Public Class OMDayInMonth
                             e.MarginBounds.Y + Me.Location.Y + lstAppointments.Location.Y, _
                             lstAppointments.Width, lstAppointments.Height)
         End If
+        pen.Dispose()
 
         'set the color of text and background
+        br.Dispose()
+        br2.Dispose()
         br = New SolidBrush(lstAppointments.BackColor)
         br2 = New SolidBrush(lstAppointments.ForeColor)
 
@@ -102,7 +107,7 @@ Public Class OMDayInMonth
             g.FillRectangle(br, XMargin, e.MarginBounds.Y + Me.Location.Y + lstAppointments.Location.Y + 2, _
                             lstAppointments.Width - 4, lstAppointments.Height - 4)
         Else
-            g.FillRectangle(br, e.MarginBounds.X + Me.Location.X + lstAppointments.Location.X + 2 - XMargin, _
+            g.FillRectangle(br, e.MarginBounds.X + Me.Location.X + lstAppointments.Location.X + 2, _
                             e.MarginBounds.Y + Me.Location.Y + lstAppointments.Location.Y + 2, _
                             lstAppointments.Width - 4, lstAppointments.Height - 4)
         End If
@@ -148,6 +153,8 @@ Public Class OMDayInMonth
             lvi = Nothing
             i += 1
         End While
+        br.Dispose()
+        br2.Dispose()
     End Sub
 
     ''' <summary>

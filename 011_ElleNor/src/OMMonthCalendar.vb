@@ -195,6 +195,9 @@ Public Class OMMonthCalendar
             intNextDayNo = 0
             e.HasMorePages = False
         End Try
+        objPen.Dispose()
+        objBrush.Dispose()
+        objBrushFront.Dispose()
 
     End Sub
 
@@ -222,7 +225,8 @@ Public Class OMMonthCalendar
             With dtAppointments
                 datav = .DefaultView
                 With datav
-                    .RowFilter = "DateBegin > #" & dteFirstDateInCalendar.AddDays(-1) & "# AND DateBegin < #" & dteLastDateInCalendar.AddDays(1) & "#"
+                    ' The filter reads #...# dates as month/day/year, whatever the culture.
+                    .RowFilter = "DateBegin >= #" & dteFirstDateInCalendar.ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "# AND DateBegin < #" & dteLastDateInCalendar.AddDays(1).ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "#"
                     .Sort = "DateBegin"
                     ' Rows come sorted by DateBegin, so each cell receives its appointments in
                     ' start order.
@@ -366,6 +370,7 @@ Public Class OMMonthCalendar
     End Property
 
     Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
+        MyBase.OnPaint(e)
         e.Graphics.RotateTransform(30.0F)
     End Sub
 

@@ -139,8 +139,10 @@ Public Class Recurrence
                         ' a chosen week. Save also writes 1 for daily and weekly records.
                         If .Item(MONTH_TYPE) = 1 Then
                             Me.rbnDayInMonth.Checked = True
+                            Me.txtEveryDayInMonth.Text = .Item(EVERY_VALUE)
                         Else
                             Me.rbnTheWeek.Checked = True
+                            Me.txtEveryTheInMonth.Text = .Item(EVERY_VALUE)
                             Me.cmbWhichWeek.SelectedIndex = CInt(.Item(WEEK_IN_MONTH))
                             ' For a monthly weekday pattern, Save stores exactly one of
                             ' DAY0..DAY6 as True. The first True flag picks the cmbDay index,
@@ -336,12 +338,12 @@ Public Class Recurrence
             'Monthly
             If Me.rbnMonthly.Checked Then
                 'Is Numeric : Monthly
-                If Not IsNumeric(Me.txtEveryDayInMonth.Text) Then
+                If Me.rbnDayInMonth.Checked AndAlso Not IsNumeric(Me.txtEveryDayInMonth.Text) Then
                     MsgBox("Only numbers allowed in the 'Every' value", MsgBoxStyle.Exclamation, CLASS_NAME)
                     Return False
                 End If
                 'Is Numeric : Monthly
-                If Not IsNumeric(Me.txtEveryTheInMonth.Text) Then
+                If Not Me.rbnDayInMonth.Checked AndAlso Not IsNumeric(Me.txtEveryTheInMonth.Text) Then
                     MsgBox("Only numbers allowed in the 'Every' value", MsgBoxStyle.Exclamation, CLASS_NAME)
                     Return False
                 End If
@@ -375,6 +377,10 @@ Public Class Recurrence
                     .Add(Me.rbnWeekly.Checked, WEEKLY)
                     .Add(Me.rbnMonthly.Checked, MONTHLY)
                     .Add(CLng(Me.txtDayInMonth.Text), DAY_IN_MONTH)
+                    'Weeks
+                    If Me.cmbWhichWeek.SelectedIndex = -1 Then
+                        Me.cmbWhichWeek.SelectedIndex = 0
+                    End If
                     .Add(Me.cmbWhichWeek.SelectedIndex, WEEK_IN_MONTH)
 
                     ' WEEK_DAY is True only for a daily pattern with the weekday option
@@ -413,11 +419,6 @@ Public Class Recurrence
                         .Add(2, END_TYPE)
                         ' The count is stored as the raw text. Init converts it with CLng.
                         .Add(Me.txtTimes.Text, END_VALUE)
-                    End If
-
-                    'Weeks
-                    If Me.cmbWhichWeek.SelectedIndex = -1 Then
-                        Me.cmbWhichWeek.SelectedIndex = 0
                     End If
 
                     ' Monthly stores exactly one True DAY flag taken from cmbDay, and falls

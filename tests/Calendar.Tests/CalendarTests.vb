@@ -310,4 +310,108 @@ Public Class CalendarTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub EditedTimesMustEndAfterTheStartAndLateTimesOpen()
+        Dim objViewer As CalendarViewer = OpenViewer()
+        Dim intEndShown As Integer = -1
+        Insert("Call", dteDay.AddHours(9), "ALL")
+        Insert("Late call", dteDay.AddHours(22).AddMinutes(50), "ALL")
+
+        ' The same day, an end time before the start time is refused.
+        Find(objViewer, "Subject = 'Call'")
+        Using objDialogs As New Dialogs(Function(f, t)
+                                            If f.Name <> "frmScheduleAppoitment" Then Return DialogResult.OK
+                                            Ctl(Of ComboBox)(f, "cmbEndHour").SelectedIndex = 16
+                                            ClickTool(f, "Save")
+                                            Return DialogResult.Cancel
+                                        End Function)
+            objViewer.DoEditAppointment()
+            Assert.Contains("End Date cannot be before Start Date", objDialogs.Texts)
+        End Using
+        Assert.Equal(dteDay.AddHours(10), Find(OpenViewer(), "Subject = 'Call'").DateEnd)
+
+        ' An end at 23:50 opens on the last half-hour slot.
+        Find(objViewer, "Subject = 'Late call'")
+        Using objDialogs As New Dialogs(Function(f, t)
+                                            intEndShown = Ctl(Of ComboBox)(f, "cmbEndHour").SelectedIndex
+                                            Return DialogResult.Cancel
+                                        End Function)
+            objViewer.DoEditAppointment()
+            Assert.Equal({"Appointment"}, objDialogs.Texts)
+        End Using
+        Assert.Equal(47, intEndShown)
+    End Sub
+
+    <Fact>
+    Public Sub MonthlyRecurrenceReopensWithItsInterval()
+        Dim objSaved As EvmeDor.clsContainer = Nothing
+        For Each intType As Integer In {1, 2}
+            Dim objInfo As New EvmeDor.clsContainer
+            Dim arrValues() As Object = {False, False, True, 3L, "5", False, 2L, 15L, CLng(intType), 2L, False, False, False, True, False, False, False}
+            For i As Integer = 0 To arrValues.Length - 1
+                objInfo.Add(arrValues(i), {Recurrence.DAILY, Recurrence.WEEKLY, Recurrence.MONTHLY, Recurrence.EVERY_VALUE, Recurrence.END_VALUE, Recurrence.WEEK_DAY, Recurrence.WEEK_IN_MONTH, Recurrence.DAY_IN_MONTH,
+                            Recurrence.MONTH_TYPE, Recurrence.END_TYPE, Recurrence.DAY0, Recurrence.DAY1, Recurrence.DAY2, Recurrence.DAY3, Recurrence.DAY4, Recurrence.DAY5, Recurrence.DAY6}(i))
+            Next
+            ' Opened on the stored pattern and saved as it is.
+            Dim objRecurrence As New Recurrence
+            AddHandler objRecurrence.OnClose, Sub(Info) objSaved = Info
+            objRecurrence.Init(Date.Today, objInfo)
+            Using New Dialogs(Function(f, t)
+                                  Ctl(Of Button)(f, "btnSave").PerformClick()
+                                  Return DialogResult.None
+                              End Function)
+                objRecurrence.ShowDialog(Nothing)
+            End Using
+            Assert.Equal({3L, CLng(intType), 15L}, {objSaved.Item(Recurrence.EVERY_VALUE), CLng(objSaved.Item(Recurrence.MONTH_TYPE)), objSaved.Item(Recurrence.DAY_IN_MONTH)})
+            If intType = 2 Then Assert.Equal({2L, True}, {CLng(objSaved.Item(Recurrence.WEEK_IN_MONTH)), objSaved.Item(Recurrence.DAY3)})
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub ReminderDaysAheadRunsItsTimerUntilItsPoint()
+        Dim objApp As New ElleNor.Calendar.Appointment With {.DateBegin = Date.Today.AddDays(3).AddHours(10), .Reminder = 15}
+        ' ActivateReminder counts whole minutes.
+        Dim dblExpected As Double = (objApp.DateBegin.AddMinutes(-15) - Date.Today.AddMinutes(Math.Floor((Now - Date.Today).TotalMinutes))).TotalMilliseconds
+        objApp.ActivateReminder()
+        Try
+            Assert.True(objApp.Timer.Enabled)
+            Assert.InRange(objApp.Timer.Interval, dblExpected - 60000, dblExpected)
+        Finally
+            objApp.Timer.Stop()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub MonthCellsHoldTheirDaysAppointmentsInAnyCulture()
+        Dim objCulture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        ' May 2024 begins on a Wednesday: its cells run from Monday 29 April to Sunday 9 June.
+        For Each strCulture As String In {objCulture.Name, "en-GB", "de-DE"}
+            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(strCulture)
+            Try
+                Using objMonth As New OMMonthCalendar
+                    objMonth.dtAppointments = New DataTable
+                    With objMonth.dtAppointments
+                        .Columns.Add("DateBegin", GetType(Date))
+                        .Columns.Add("AllDay", GetType(Boolean))
+                        .Columns.Add("Subject", GetType(String))
+                        .Columns.Add("Location", GetType(String))
+                        .Rows.Add(New Date(2024, 4, 28, 10, 0, 0), False, "Before", "A")
+                        .Rows.Add(New Date(2024, 4, 29, 9, 0, 0), False, "First", "B")
+                        .Rows.Add(New Date(2024, 5, 20, 14, 0, 0), True, "Mid", "C")
+                        .Rows.Add(New Date(2024, 6, 9, 23, 0, 0), False, "Last", "D")
+                        .Rows.Add(New Date(2024, 6, 10, 8, 0, 0), False, "After", "E")
+                    End With
+                    objMonth.StartDate = New Date(2024, 5, 15)
+                    objMonth.LoadAppointments()
+                    Assert.Equal("04-29 First[B] 09:00:00, 05-20 Mid[C] All Day, 06-09 Last[D] 23:00:00", String.Join(", ",
+                                 From d In objMonth.Controls.OfType(Of OMDayInMonth)() Order By d.DateOfDay
+                                 From i In DirectCast(d.Controls.Find("lstAppointments", True)(0), ListView).Items.Cast(Of ListViewItem)()
+                                 Select d.DateOfDay.ToString("MM-dd") & " " & i.Text & " " & i.SubItems(1).Text))
+                End Using
+            Finally
+                Threading.Thread.CurrentThread.CurrentCulture = objCulture
+            End Try
+        Next
+    End Sub
+
 End Class

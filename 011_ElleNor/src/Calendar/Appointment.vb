@@ -93,7 +93,7 @@ Namespace Calendar
                                 rctIcon.X = rctIcon.X + 22
                             End If
 
-                            If CurrentReminder Then
+                            If CurrentReminder > 0 Then
                                 img = New Icon(m_strDBCONPath & "\Reminder.ico")
                                 grp.DrawIconUnstretched(New Icon(img, 15, 15), rctIcon)
 
@@ -145,9 +145,9 @@ Namespace Calendar
                     decTo = ((objDate.Hour * TICKS_IN_MINUTE * 60) + (objDate.Minute * TICKS_IN_MINUTE))
                     If objDate.Date.CompareTo(Now.Date) = 1 Then
 
-                        ' Adds one day (86,400,000 ms) when the start falls on a later date. It
-                        ' adds only one day, however many days ahead the start is.
-                        decTo = decTo + 86400000
+                        ' Adds the whole days (86,400,000 ms each) when the start falls on a later
+                        ' date.
+                        decTo = decTo + objDate.Date.Subtract(Now.Date).TotalMilliseconds
                     End If
 
                     decTo = decTo - decFrom
@@ -164,6 +164,7 @@ Namespace Calendar
                             ShowReminder()
                         ElseIf decTo > 0 Then
                             m_objTimer.Interval = decTo
+                            m_objTimer.Start()
                         End If
                     Else
                         ' The start is now or already past, so both values become -1 before the
