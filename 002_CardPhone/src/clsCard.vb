@@ -46,8 +46,9 @@ Public Class clsCard
     Public Property CurrentRow() As DataRow
         Set(ByVal Value As DataRow)
 
-            ' If the form fails validation, a new form is built before the row is loaded.
-            If objFieldChooser.Validate = False Then
+            ' If the form was closed (and so disposed) or fails validation, a new form is built
+            ' before the row is loaded.
+            If objFieldChooser.IsDisposed OrElse objFieldChooser.Validate = False Then
                 InitForm()
             End If
             drCurrent = Value
@@ -65,6 +66,7 @@ Public Class clsCard
                 Else
                     ctlShared.Checked = False
                 End If
+                ctlAutoSync.Checked = CBool(drCurrent("AutoSync"))
             Else
                 ctlShared.Checked = True
                 ctlAutoSync.Checked = True
@@ -87,6 +89,8 @@ Public Class clsCard
             If mdMode = Mode.mdNew Then
                 ' New cards keep the second page locked until Next is pressed.
                 ctlCard.TabPages(1).Enabled = False
+            Else
+                ctlCard.TabPages(1).Enabled = True
             End If
             For i = 0 To AvailibleContainer.Count - 1
                 ctlChooser.AddToUnSelected(AvailibleContainer.Item(i))
@@ -181,7 +185,7 @@ Public Class clsCard
     End Sub
 
     ''' <summary>
-    ''' Edits go into the row as they happen, so a cancel leaves them in the row.
+    ''' Edits go into the row as they happen; on a cancel clsCards rolls an edited row back.
     ''' </summary>
     Private Sub ctlFieldName_TextChange(ByVal Text As String, ByVal Field As String) Handles ctlFieldName.TextChange
         drCurrent("CardCaption") = Text

@@ -79,6 +79,7 @@ Public Class clsCards
             ' The container is keyed by the tab name, so the entry must be removed before the
             ' tab itself.
             objCardContainer.Remove(objCardContainer.Item(ctlCards.SelectedTab.Name).Name)
+            dsCards.Tables(CARDS_TABLE).Rows.RemoveAt(ctlCards.SelectedIndex)
             ctlCards.TabPages.Remove(ctlCards.SelectedTab)
             ctlCards.SelectedIndex = 0
             ' The grid is moved to the first tab, which becomes selected after the delete.
@@ -97,7 +98,7 @@ Public Class clsCards
                 .CurrentMode = clsCard.Mode.mdEdit
                 ' The row is chosen by the tab's position. This relies on tabs being in the
                 ' same order as the table rows, which Init and the create path keep by
-                ' appending both together.
+                ' appending both together, and DeleteCard by removing both.
                 .CurrentRow = dsCards.Tables(CARDS_TABLE).Rows(ctlCards.SelectedIndex)
                 .Init(AvailibleContainer, SelectedContainer)
                 .HelpNamespace = strHelpNamespace
@@ -228,6 +229,7 @@ Public Class clsCards
                                                                 "Owner='" & Replace(.Item("Owner").ToString(), "'", "''") & "'," & _
                                                                 "AutoSync=" & .Item("AutoSync") & " " & _
                                                                 "where ID=" & .Item("ID"))
+                        .AcceptChanges()
                         ' The timer follows the edited card, which is the tab currently shown.
                         If .Item("AutoSync") = True Then
                             tmrAutoSync.Enabled = True
@@ -246,6 +248,7 @@ Public Class clsCards
                     Dim rdrReader As OleDb.OleDbDataReader = objConn.ExecuteQueryStatement("Select max(id) from Cards", False)
                     If rdrReader.Read Then
                         objCard.CurrentRow("ID") = rdrReader.GetValue(0)
+                        objCard.CurrentRow.AcceptChanges()
                     Else
                         ' The reader is closed on both paths, before the throw here and after
                         ' a successful read below.
@@ -289,9 +292,10 @@ Public Class clsCards
                     RaiseEvent OnAfterCardCreated(CType(dsCards.Tables(CARDS_TABLE).Rows(dsCards.Tables(CARDS_TABLE).Rows.Count - 1)("ID"), Integer), Selected)
                 End If
             Else
-                ' When the dialog closes without saving, pending changes in dsContacts are
-                ' rolled back.
+                ' When the dialog closes without saving, pending changes in dsContacts and a
+                ' cancelled edit of the card's row are rolled back.
                 dsContacts.RejectChanges()
+                If CardMode = clsCard.Mode.mdEdit Then objCard.CurrentRow.RejectChanges()
             End If
         Catch excErr As Exception
             Throw excErr

@@ -158,9 +158,10 @@ Public Class clsNotes
                 Case 6
                     With dlgFont
                         .Font = txtNotes.SelectionFont
-                        .ShowDialog()
-                        txtNotes.SelectionFont = .Font
-                        txtNotes.SelectionColor = .Color
+                        If .ShowDialog() = DialogResult.OK Then
+                            txtNotes.SelectionFont = .Font
+                            txtNotes.SelectionColor = .Color
+                        End If
                     End With
             End Select
             If Not objFont Is Nothing Then txtNotes.SelectionFont = objFont

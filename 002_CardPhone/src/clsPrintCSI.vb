@@ -23,6 +23,7 @@ Public Class clsPrintCSI
     Private WithEvents ctlChooser As BriveVo.ctlChooser
     Private WithEvents tpSelectedValues As TabPage
     Private WithEvents tpPageSettings As TabPage
+    Private intNextLine As Integer
 
     ''' <summary>
     ''' The chooser is cleared first so calling Init again does not list the values twice.
@@ -104,6 +105,7 @@ Public Class clsPrintCSI
         Dim arLine, strData As String
         Dim arPrintingLine As String()
         Dim intLine As Integer
+        Dim sngTop As Single
 
         ' The brush uses the text box colour, so the printout matches the colour set from the font
         ' dialog.
@@ -113,11 +115,22 @@ Public Class clsPrintCSI
         ' nothing.
         arPrintingLine = strData.Split(New String() {vbCrLf}, StringSplitOptions.None)
         With e
-            For intLine = 0 To arPrintingLine.Length - 1
+            sngTop = .MarginBounds.Top + 5
+            For intLine = intNextLine To arPrintingLine.Length - 1
                 arLine = arPrintingLine(intLine)
-                .Graphics.DrawString(arLine, txtData.Font, fcPrintFont, .MarginBounds.Left + 5, .MarginBounds.Top + 5 + (15 * intLine))
+                ' A line that would pass the bottom margin starts the next page (unless it is the
+                ' page's first line, which could fit on no page).
+                If intLine > intNextLine AndAlso sngTop + txtData.Font.GetHeight(.Graphics) > .MarginBounds.Bottom Then
+                    .HasMorePages = True
+                    Exit For
+                End If
+                .Graphics.DrawString(arLine, txtData.Font, fcPrintFont, .MarginBounds.Left + 5, sngTop)
+                sngTop = sngTop + txtData.Font.GetHeight(.Graphics)
             Next
+            ' The next page goes on at the first line not drawn; the next job starts at the top.
+            intNextLine = If(.HasMorePages, intLine, 0)
         End With
+        fcPrintFont.Dispose()
     End Sub
     Private Sub cmbZoomList_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbZoomList.SelectedIndexChanged
         ' Entry positions map to zoom factors, so the combo list order must stay in step with
@@ -179,9 +192,10 @@ Public Class clsPrintCSI
                 Case 3
                     With dlgFont
                         .Font = txtData.Font
-                        .ShowDialog()
-                        txtData.Font = .Font
-                        txtData.ForeColor = .Color
+                        If .ShowDialog() = DialogResult.OK Then
+                            txtData.Font = .Font
+                            txtData.ForeColor = .Color
+                        End If
                     End With
             End Select
             If Not objFont Is Nothing Then txtData.Font = objFont

@@ -65,12 +65,14 @@ Public Class clsSettings
         Else
             rbnYahooMaps.Checked = True
         End If
-        ' Save and Cancel only hide the form, so the same instance is shown again next time.
-        objSettings.ShowDialog()
+        ' Save hides the form, so the same instance is shown again next time. Anything else
+        ' reloads the saved settings (and a new form), so cancelled changes are not kept.
+        If objSettings.ShowDialog() <> Windows.Forms.DialogResult.OK Then LoadSetting(strFileName)
     End Sub
     'Function to Load the User Settings from the Application's .INI File
     Public Sub LoadSetting(ByVal FileName As String)
         Dim sndPath As String
+        strFileName = FileName
         Try
             ' Calling LoadSetting again builds a new form and rebinds the WithEvents handlers to
             ' its controls.

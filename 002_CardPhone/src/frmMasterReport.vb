@@ -38,12 +38,12 @@ Public Class frmMasterReport
         rtExcel = 3
     End Enum
 
-    Protected Sub ExportReport(ByVal Report As Object, ByVal ReportType As ReportTypes, Optional ByVal Params As ParameterValue = Nothing)
+    Protected Function ExportReport(ByVal Report As Object, ByVal ReportType As ReportTypes, Optional ByVal Params As ParameterValue = Nothing) As Byte()
         ' Wraps the single value in an array, so it is applied to the first parameter field.
-        ExportReport(Report, ReportType, New ParameterValue() {Params})
-    End Sub
+        Return ExportReport(Report, ReportType, New ParameterValue() {Params})
+    End Function
 
-    Protected Sub ExportReport(ByVal Report As Object, ByVal ReportType As ReportTypes, ByVal Params() As ParameterValue)
+    Protected Function ExportReport(ByVal Report As Object, ByVal ReportType As ReportTypes, ByVal Params() As ParameterValue) As Byte()
         Dim ExportOptions As New ExportOptions
         Dim MyParameterValues As ParameterValues
         Dim Btr() As Byte
@@ -78,9 +78,11 @@ Public Class frmMasterReport
 
         'Export the file
         Dim StreamResult As System.IO.Stream = Report.FormatEngine.ExportToStream(ExportRequestContext)
-        ReDim Btr(CInt(StreamResult.Length))
+        ReDim Btr(CInt(StreamResult.Length) - 1)
         StreamResult.Read(Btr, 0, CInt(StreamResult.Length))
-    End Sub
+        StreamResult.Close()
+        Return Btr
+    End Function
 
     Protected Sub DoLogon(ByVal Report As Object)
         Dim MyConnectionInfo As New ConnectionInfo

@@ -15,9 +15,14 @@ Public Class CardJobsTests
         Return If(p IsNot Nothing, p.GetValue(o), o.GetType().GetField(name, ANY).GetValue(o))
     End Function
 
+    ''' <summary>The card wizard that shows.</summary>
+    Private Shared Function Shown() As CardPhone.frmCard
+        Return Application.OpenForms.OfType(Of CardPhone.frmCard)().Last(Function(f) f.Visible)
+    End Function
+
     ''' <summary>Fills the visible card wizard and presses Finish.</summary>
     Private Shared Function Wizard(ByVal name As String, ByVal isShared As Boolean, ByVal field As String, Optional ByVal removeAll As Boolean = False) As CardPhone.frmCard
-        Dim w As CardPhone.frmCard = Application.OpenForms.OfType(Of CardPhone.frmCard)().Last(Function(f) f.Visible)
+        Dim w As CardPhone.frmCard = Shown()
         w.ctlFieldName.Text = name
         w.ctlShared.Checked = isShared
         w.btnNext.PerformClick()
@@ -119,6 +124,56 @@ Public Class CardJobsTests
     End Sub
 
     <Fact>
+    Public Sub J8_AWizardClosedOrCancelledLeavesTheNextOneWhole()
+        Using b As New Behind, d As New Dialogs(DialogResult.OK)
+            b.Click("mnuCards_Add")
+            Shown().Close()
+            b.Click("mnuCards_Add")
+            Wizard("Suppliers", True, "Company")
+            b.Click("mnuCards_Add")
+            Shown().btnCancel1.PerformClick()
+            ClickTab(b, 0)
+            b.Click("mnuCards_Edit")
+            Assert.False(Shown().ctlchkAutoSync.Checked)
+            Shown().ctlFieldName.Text = "Renamed"
+            Shown().btnCancel1.PerformClick()
+            b.Click("mnuCards_Edit")
+            Assert.Equal("Contacts", Shown().ctlFieldName.Text)
+            Wizard("People", True, "City")
+            b.Click("mnuCards_Add")
+            Wizard("Vendors", True, Nothing)
+            ' A cancel after a saved edit or add keeps what was saved.
+            For Each intTab As Integer In {0, 2}
+                ClickTab(b, intTab)
+                b.Click("mnuCards_Edit")
+                Shown().btnCancel1.PerformClick()
+                b.Click("mnuCards_Edit")
+                Wizard(Shown().ctlFieldName.Text, True, Nothing)
+            Next
+            Assert.Empty(d.Texts)
+            Assert.Equal({"1|People|ALL|False", "2|Suppliers|ALL|True", "3|Vendors|ALL|True"}, Db("SELECT * FROM Cards"))
+            Assert.Equal({"1,2,5,9,13"}, Db("SELECT ViewFields FROM Views WHERE CardID = 1"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub J8_EditAfterADeleteEditsTheSelectedCard()
+        Using b As New Behind, d As New Dialogs(DialogResult.OK)
+            For Each strName As String In {"A", "B"}
+                b.Click("mnuCards_Add")
+                Wizard(strName, True, Nothing)
+            Next
+            ClickTab(b, 1)
+            b.Click("mnuCards_Delete")
+            ClickTab(b, 1)
+            b.Click("mnuCards_Edit")
+            Assert.Equal("B", Shown().ctlFieldName.Text)
+            Wizard("C", True, Nothing)
+            Assert.Equal({"1|Contacts|ALL|False", "3|C|ALL|True"}, Db("SELECT * FROM Cards"))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub J9_RenameACustomFieldsCaption()
         Using b As New Behind(True)
             Using d As New Dialogs(Function(f As Form, t As String) As DialogResult
@@ -165,6 +220,40 @@ Public Class CardJobsTests
     End Sub
 
     <Fact>
+    Public Sub J10_CancelKeepsTheSavedSettings()
+        Using b As New Behind(True)
+            For Each blnCancel As Boolean In {True, False}
+                Dim frm As CardPhone.frmSettings = Nothing
+                Using d As New Dialogs(Function(f As Form, t As String) As DialogResult
+                                           If Not TypeOf f Is CardPhone.frmSettings Then
+                                               frm.ColorDialog1.Color = Color.Red
+                                               Return DialogResult.OK
+                                           End If
+                                           frm = f
+                                           If blnCancel Then
+                                               frm.btnGrdiRowColor.PerformClick()
+                                               frm.ctlEmail.Text = "me@example.com"
+                                               frm.rbnYahooMaps.Checked = True
+                                               frm.btnCancel.PerformClick()
+                                           Else
+                                               frm.btnSave.PerformClick()
+                                           End If
+                                           Return DialogResult.None
+                                       End Function)
+                    b.Click("mnuTools_Settings")
+                End Using
+                Assert.Equal(CardPhone.clsSettings.MapType.mtMapQuest, b.Settings.CurrentMapType)
+                Assert.Equal(-1, b.Settings.GridRowColor)
+                Assert.Equal("", b.Settings.FromAddress)
+            Next
+            Dim astrIni() As String = File.ReadAllLines(Path.Combine(b.Folder, "settings.ini"))
+            For Each strLine As String In {"GridRowColor=-1", "DefaultMail=", "MapType=2"}
+                Assert.Contains(strLine, astrIni)
+            Next
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub J10_AnUnreadableIniIsWrittenBackFromTheGrid()
         Using b As New Behind
             Dim strIni As String = Path.Combine(b.Folder, "settings.ini")
@@ -204,6 +293,25 @@ Public Class CardJobsTests
             Assert.Equal(0.5F, sngZoom)
             Assert.IsType(Of Printing.InvalidPrinterException)(objError)
             Assert.IsType(Of Printing.StandardPrintController)(objController)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub J11_SupplierTextRunsOnToASecondPageAtItsFontsLineHeight()
+        Dim objPrint As New CardPhone.clsPrintCSI
+        objPrint.Init(New EvmeDor.clsContainer)
+        Dim txt As TextBox = Member(objPrint, "txtData")
+        txt.Font = New Font(txt.Font.FontFamily, 72)
+        txt.Text = String.Join(vbCrLf, Enumerable.Range(1, 10))
+        Dim ps As New Printing.PageSettings With {.PaperSize = New Printing.PaperSize("Letter", 850, 1100)}
+        Using bmp As New Bitmap(850, 1100), g As Graphics = Graphics.FromImage(bmp)
+            ' Prints one page; True when more pages follow.
+            Dim MorePages = Function() As Boolean
+                                Dim e As New Printing.PrintPageEventArgs(g, New Rectangle(100, 100, 650, 900), New Rectangle(0, 0, 850, 1100), ps)
+                                GetType(CardPhone.clsPrintCSI).GetMethod("objPrintDocument_PrintPage", ANY).Invoke(objPrint, {Nothing, e})
+                                Return e.HasMorePages
+                            End Function
+            Assert.Equal({True, False, True}, {MorePages(), MorePages(), MorePages()})
         End Using
     End Sub
 
