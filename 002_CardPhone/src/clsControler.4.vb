@@ -331,9 +331,10 @@ Partial Public Class clsControler
                     .Columns.Remove(.Columns.Item(4))
                 Loop
 
-                If grdContacts.Width > 50 Then
+                If grdContacts.Width > 50 AndAlso .Columns.Count > 0 Then
                     ' Example: a grid 615 wide with 4 columns gives (615 / 4) - 15 = 138. The
-                    ' width check skips this while the grid is barely laid out.
+                    ' width check skips this while the grid is barely laid out, the count check
+                    ' when the card has no view and so no column.
                     grdContacts.PreferredColumnWidth = (grdContacts.Width / .Columns.Count) - 15
                 End If
 

@@ -408,7 +408,7 @@ Partial Public Class clsControler
 
                         objView.RowFilter = ""
 
-                        objView.RowFilter = "FieldCaption = '" & .Item(i) & "'"
+                        objView.RowFilter = "FieldCaption = '" & Replace(.Item(i), "'", "''") & "'"
 
                         ' Builds a comma list of Field IDs from the chosen captions. Each caption
                         ' must match a row in Fields, otherwise objView(0) throws.
@@ -513,17 +513,17 @@ Partial Public Class clsControler
         Dim chrField As Char
         Dim strField As String
         Try
-            strField = grdContacts.DataSource.Rows(grdContacts.CurrentRowIndex).Item(0)
+            strField = grdContacts.DataSource.DefaultView(grdContacts.CurrentRowIndex).Item(0)
 
             If strField.Length > 0 Then
 
                 chrField = strField.Chars(0)
 
-                If Char.IsLetter(chrField) Then
+                If Char.ToUpper(chrField) Like "[A-Z]" Then
                     chrField = Char.ToUpper(chrField)
                     ' 'Z' is 90, so Z maps to 0 and A to 25. For example, "M" (77) gives 13. Only
-                    ' the first character of column 0 is used, and rows whose text starts with a
-                    ' non-letter leave the trackbar unchanged.
+                    ' the first character of column 0 is used, and rows whose text starts with
+                    ' anything but A to Z (a digit, an accented letter) leave the trackbar unchanged.
                     tbrAlpha.Value = 90 - Asc(chrField)
                 End If
             End If
@@ -638,7 +638,7 @@ Partial Public Class clsControler
 
                     ' Fields are matched by caption, so two fields with the same caption would
                     ' both resolve to the first match.
-                    objView.RowFilter = "FieldCaption = '" & .Item(i) & "'"
+                    objView.RowFilter = "FieldCaption = '" & Replace(.Item(i), "'", "''") & "'"
 
                     objRow.Item("ViewFields") = objRow.Item("ViewFields") & objView(0).Row("ID") & ","
 

@@ -83,7 +83,7 @@ Partial Public Class clsControler
             With SelectedFields
                 For intIndex = 0 To .Count - 1
                     drvFields.RowFilter = ""
-                    drvFields.RowFilter = "FieldCaption = '" & .Item(intIndex) & "'"
+                    drvFields.RowFilter = "FieldCaption = '" & Replace(.Item(intIndex), "'", "''") & "'"
 
                     ' ViewFields becomes a comma list of field IDs, for example "3,7,12,". The
                     ' trailing comma is cut below. An empty SelectedFields makes that Substring
@@ -149,7 +149,9 @@ Partial Public Class clsControler
             dtViews.DefaultView.RowFilter = "CardID = " & objCards.selectedCardID
 
             If dtViews.DefaultView.Count <> 0 Then
-                dtViews.Rows.Remove(dtViews.DefaultView.Item(0).Row)
+                Do While dtViews.DefaultView.Count <> 0
+                    dtViews.Rows.Remove(dtViews.DefaultView.Item(0).Row)
+                Loop
                 ' The SQL delete removes every view stored for this card.
                 objConn.ExecuteStatement("Delete from Views where CardID = " & objCards.selectedCardID, False)
             End If
@@ -239,14 +241,14 @@ Partial Public Class clsControler
                         For intCol = 0 To dtContacts.Columns.Count - 1
                             ' strLine starts as Nothing, and &= treats it as an empty string. A
                             ' table with no columns leaves it empty, and Substring then throws.
-                            strLine &= dtContacts.Columns(intCol).ColumnName & ","
+                            strLine &= CsvValue(dtContacts.Columns(intCol).ColumnName) & ","
                         Next
                         strLine = strLine.Substring(0, strLine.Length - 1)
                         sw.WriteLine(strLine)
                         For intRow = 0 To dtContacts.Rows.Count - 1
                             strLine = ""
                             For intCol = 0 To dtContacts.Columns.Count - 1
-                                strLine &= dtContacts.Rows(intRow).Item(intCol) & ","
+                                strLine &= CsvValue(dtContacts.Rows(intRow).Item(intCol) & "") & ","
                             Next
                             strLine = strLine.Substring(0, strLine.Length - 1)
                             sw.WriteLine(strLine)
@@ -293,7 +295,7 @@ Partial Public Class clsControler
 
                         'Get The Header
                         For intCol = 0 To CtlDataEntry1.Fields.Count - 1
-                            strLine &= CtlDataEntry1.Fields(intCol).Caption & ","
+                            strLine &= CsvValue(CtlDataEntry1.Fields(intCol).Caption) & ","
                         Next
                         'Write the header
                         strLine = strLine.Substring(0, strLine.Length - 1)
@@ -302,7 +304,7 @@ Partial Public Class clsControler
                         strLine = ""
 
                         For intCol = 0 To CtlDataEntry1.Fields.Count - 1
-                            strLine &= CtlDataEntry1.Fields(intCol).Text & ","
+                            strLine &= CsvValue(CtlDataEntry1.Fields(intCol).Text) & ","
                         Next
                         'Write the values
                         strLine = strLine.Substring(0, strLine.Length - 1)
@@ -319,6 +321,15 @@ Partial Public Class clsControler
             ShowError("Could not preform export operation, please check that your enough premition to create a new file in the directory you chose.", "CardPhone")
         End Try
     End Sub
+
+    ''' <summary>
+    ''' A value with a comma, a quote or a line break goes in quotes, each quote doubled, so that it
+    ''' stays one CSV column: Rome, "Italy" becomes "Rome, ""Italy""".
+    ''' </summary>
+    Private Function CsvValue(ByVal Value As String) As String
+        If Value.IndexOfAny(New Char() {","c, """"c, ControlChars.Cr, ControlChars.Lf}) = -1 Then Return Value
+        Return """" & Value.Replace("""", """""") & """"
+    End Function
 
     ''' <summary>
     ''' Lays out the current entry's fields as caption and value pairs in 40 high rows. HasMorePages

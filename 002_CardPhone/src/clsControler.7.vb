@@ -171,9 +171,9 @@ Partial Public Class clsControler
             Dim xndItem As XmlNode
             Dim xmlDoc As XmlDocument
             ctlFileDialog.Filter = "CardPhone DataSource(*.cpds)|*.cpds"
-            ctlFileDialog.ShowDialog()
-            strFile = ctlFileDialog.FileName
-            ' An empty file name leaves both configuration files untouched.
+            ' A cancelled dialog leaves the name empty, and an empty file name leaves both
+            ' configuration files untouched.
+            If ctlFileDialog.ShowDialog() = DialogResult.OK Then strFile = ctlFileDialog.FileName
             If strFile <> "" Then
                 If CType(enmCurrentPanel, CurrentPanel) = CurrentPanel.cpContacts Then
                     xmlDoc = New XmlDocument()
@@ -254,17 +254,14 @@ Partial Public Class clsControler
                     intGroupID = objGen.DBValueToLong(rdData.GetValue(0)) + 1
                     rdData.Close()
 
-                    objName = strLine.Split(CType(",", Char))
+                    objName = CsvFields(strLine)
 
                     'map import fields to CardPhone fields
                     'we are a gready fallih
                     'we only care about filling the cardphone fields
 
-                    intLastField = objName.Length - 1
-                    ' Only the first N fields are matched, where N is the number of header
-                    ' columns. With a 2-column header and 10 fields, only fields 0 and 1 are
-                    ' checked against the header.
-                    If intLastField > CtlDataEntry1.Fields().Count - 1 Then intLastField = CtlDataEntry1.Fields().Count - 1
+                    ' Every field is matched against every header column, whatever their counts.
+                    intLastField = CtlDataEntry1.Fields().Count - 1
 
                     intCount = 0
                     Me.frmContacts.Cursor = Cursors.WaitCursor
@@ -305,7 +302,7 @@ Partial Public Class clsControler
                     ' returns Nothing there and Nothing compares equal to "".
                     While strLine <> ""
 
-                        objName = strLine.Split(CType(",", Char))
+                        objName = CsvFields(strLine)
                         ' Pads short lines up to the highest mapped column so that indexing never
                         ' runs past the end. Padded entries are Nothing, which VB treats as equal
                         ' to "", so they are skipped below. For example, with columns 0 and 4
@@ -363,6 +360,19 @@ Partial Public Class clsControler
             End If
         End Try
     End Sub
+
+    ''' <summary>
+    ''' Splits one CSV line at its commas. A value in quotes keeps its commas, and two quotes in it
+    ''' stand for one, as the export writes them: "Rome, Italy",5 gives Rome, Italy and 5.
+    ''' </summary>
+    Private Function CsvFields(ByVal Line As String) As String()
+        Dim objParser As New Microsoft.VisualBasic.FileIO.TextFieldParser(New StringReader(Line))
+        objParser.SetDelimiters(",")
+        objParser.TrimWhiteSpace = False
+        CsvFields = objParser.ReadFields()
+        ' The parser gives nothing for a blank line: it is one blank value.
+        If CsvFields Is Nothing Then CsvFields = New String() {Line}
+    End Function
 
     Private Sub mnuHelp_Open_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuHelp_Open.Click
         ShowHelp(Me.frmContacts, Me.ctlHlp.HelpNamespace)
@@ -453,7 +463,7 @@ Partial Public Class clsControler
                 ' Clicking the header of the sorted column toggles between ASC and DESC. For
                 ' example, "Name ASC " becomes "Name DESC ", and the next click makes it "Name ASC
                 ' " again. Clicking any other column sorts it ascending.
-                If dtContacts.DefaultView.sort.IndexOf(strCurrentGridColumn) > -1 Then
+                If dtContacts.DefaultView.sort.Split(New Char() {","c, " "c})(0) = strCurrentGridColumn Then
                     If dtContacts.DefaultView.sort.IndexOf("DESC") = -1 Then
                         dtContacts.DefaultView.sort = strCurrentGridColumn & " DESC "
                     Else
@@ -562,6 +572,7 @@ Partial Public Class clsControler
             dgcContact = Nothing
         Catch Ex As Exception
             'if form has closed
+            ExceptionHandler.LogError(Ex, "CardPhone", CLASS_NAME, "objCards_OnSyncRequest")
         End Try
     End Sub
 

@@ -102,6 +102,8 @@ Partial Public Class clsControler
             ' Assigning the Double to an Integer rounds it: a click at Y = 50 gives a jump of 5,
             ' so Value becomes 20, which is "F".
             intJump = e.Y / dblScrollValue
+            ' The last few pixels round up past the bottom step, which is Maximum.
+            If intJump > .Maximum Then intJump = .Maximum
             ' The top of the slider is Maximum, so the value counts down as the click moves down.
             .Value = .Maximum - intJump
         End With

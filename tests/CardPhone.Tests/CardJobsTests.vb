@@ -81,6 +81,16 @@ Public Class CardJobsTests
     End Sub
 
     <Fact>
+    Public Sub J8_ACardWithoutAViewStartsWithNoColumnsAndCanBeDeleted()
+        Using d As New Dialogs(DialogResult.OK), b As New Behind("INSERT INTO Cards (CardCaption, Owner, AutoSync) VALUES ('Suppliers', 'ALL', 0)", "UPDATE Views SET CardID = 2", "INSERT INTO Contacts (Owner, CardID, FirstName) VALUES ('ALL', 1, 'Ann'), ('ALL', 2, 'Bob')")
+            Assert.Equal("Please delete this card. This card does not have any view associated.", d.Texts(0))
+            Assert.Empty(CType(b.Form.grdContacts.DataSource, DataTable).Columns)
+            b.Click("mnuCards_Delete")
+            Assert.Equal({"Bob|||"}, b.GridRows())
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub J8_AutoSyncKeepsTheSelectedRowAndLeavesAnOpenContactWindowAlone()
         Using b As New Behind(True, "UPDATE Cards SET AutoSync = 1", "INSERT INTO Contacts (Owner, CardID, FirstName) VALUES ('ALL', 1, 'Ann'), ('ALL', 1, 'Bob')")
             b.Click("btnNext")

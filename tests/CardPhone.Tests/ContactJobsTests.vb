@@ -127,6 +127,9 @@ Public Class ContactJobsTests
             Raise(links(23), "OnClick", EventArgs.Empty)
             Assert.Equal("Record # 2 out of 3: Mike Cole", Panel(b))
             Assert.Equal("amy,Mike,Zoe", Names(b))
+            ' A press on the last pixel of the bar is its bottom step, "Z".
+            Raise(b.Form.tbrAlpha, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 5, b.Form.tbrAlpha.Height - 1, 0))
+            Assert.Equal("Record # 3 out of 3: Zoe Adams", Panel(b))
         End Using
     End Sub
 

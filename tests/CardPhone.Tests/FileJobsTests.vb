@@ -40,6 +40,20 @@ Public Class FileJobsTests
     End Sub
 
     <Fact>
+    Public Sub J13_J14_ExportQuotesCommasAndQuotesAndTheImportReadsThemBack()
+        Using b As New Behind("INSERT INTO Contacts (Owner, CardID, FirstName, LastName, BusinessPhone) VALUES ('ALL', 1, 'Ann', 'Lee, Jr.', '5"" 6')")
+            Dim strFile As String = Path.Combine(b.Folder, "contacts.csv")
+            ClickWithFile(b, "mnuToolsExport_Contacts", strFile)
+            Assert.Equal({"First Name,Last Name,Business Phone,E-Mail", "Ann,""Lee, Jr."",""5"""" 6"","}, File.ReadAllLines(strFile))
+            Assert.Equal({"Open"}, ClickWithFile(b, "mnuToolsImport_File", strFile))
+            ' A header of two columns that names the fourth field.
+            File.WriteAllLines(strFile, {"E-Mail,Last Name", "bob@x,""Day, Bob"""})
+            ClickWithFile(b, "mnuToolsImport_File", strFile)
+            Assert.Equal({"Ann|Lee, Jr.|5"" 6|", "Ann|Lee, Jr.|5"" 6|", "|Day, Bob||bob@x"}, b.GridRows())
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub J14_ImportContactsFromCsvThenSwitchToAnotherDataSource()
         If Not InOwnProcess(GetType(FileJobsTests), NameOf(J14_ImportContactsFromCsvThenSwitchToAnotherDataSource)) Then Return
         Using b As New Behind
@@ -68,6 +82,26 @@ Public Class FileJobsTests
 
             ClickWithFile(b, "mnuTools_Restore", strFile)
             Assert.Equal(strFile, DataSource(b))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub J15_RestoreCancelledLeavesTheDataSourceAsItWas()
+        If Not InOwnProcess(GetType(FileJobsTests), NameOf(J15_RestoreCancelledLeavesTheDataSourceAsItWas)) Then Return
+        Using b As New Behind
+            Dim strFile As String = Path.Combine(b.Folder, "calendar-copy.cpds")
+            File.Copy(Path.Combine(b.Folder, "calendar/calendar.cpds"), strFile)
+            ' The calendar is restored from a file first; then a restore on the contacts is cancelled.
+            b.Click("mnuView_Panel")
+            ClickWithFile(b, "mnuTools_Restore", strFile)
+            b.Click("mnuView_Panel")
+            Dim strSource As String = DataSource(b)
+            Using d As New Dialogs(DialogResult.Cancel)
+                b.Click("mnuTools_Restore")
+                Assert.Equal({"Open"}, d.Texts)
+            End Using
+            Assert.Equal(strSource, DataSource(b))
+            Assert.False(b.Form.IsDisposed)
         End Using
     End Sub
 

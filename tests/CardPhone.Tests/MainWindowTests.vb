@@ -57,6 +57,20 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
+    Public Sub J16_EmailAndUrlOfTheSortedListsFirstContact()
+        Const ZED As String = "INSERT INTO Contacts (Owner, CardID, FirstName, EMail, URL) VALUES ('ALL', 1, 'Zed', 'zed@example.org', 'www.example.org/zed')"
+        ' Another contact's address would open nothing here: the error shown is answered.
+        Using b As New Behind(True, ZED, ANN), d As New Dialogs(DialogResult.OK)
+            ContactJobsTests.ClickHeader(b, 0)
+            Assert.True(Opened(b, "mailto:ann@example.org", "mnuContact_Email"))
+        End Using
+        Using b As New Behind(True, ZED, ANN), d As New Dialogs(DialogResult.OK)
+            ContactJobsTests.ClickHeader(b, 0)
+            Assert.True(Opened(b, "http://www.example.org/home", "mnuContact_URL"))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub J16_MapNeedsTheCountryAndUrlNeedsAnAddress()
         Using b As New Behind("INSERT INTO Contacts (Owner, CardID, FirstName) VALUES ('ALL', 1, 'Bob')", ADDRESS_VIEW)
             Using d As New Dialogs(DialogResult.OK)
