@@ -49,11 +49,16 @@ Public Class frmMasterReport
         Dim Btr() As Byte
         Dim I As Integer
 
-        ' Only rtPDF sets a format; other report types leave ExportOptions as created.
+        ' Each report type sets its export format; Excel keeps the default format options.
         Select Case ReportType
             Case ReportTypes.rtPDF
                 ExportOptions.ExportFormatType = CrystalDecisions.Shared.ExportFormatType.PortableDocFormat
                 ExportOptions.FormatOptions = New CrystalDecisions.Shared.PdfRtfWordFormatOptions()
+            Case ReportTypes.rtWord
+                ExportOptions.ExportFormatType = CrystalDecisions.Shared.ExportFormatType.WordForWindows
+                ExportOptions.FormatOptions = New CrystalDecisions.Shared.PdfRtfWordFormatOptions()
+            Case ReportTypes.rtExcel
+                ExportOptions.ExportFormatType = CrystalDecisions.Shared.ExportFormatType.Excel
         End Select
 
         DoLogon(Report)

@@ -25,6 +25,8 @@ Namespace [Shared]
     Public Enum ExportFormatType
         NoFormat = 0
         PortableDocFormat = 5
+        WordForWindows
+        Excel
     End Enum
 
     Public Class PdfRtfWordFormatOptions
