@@ -105,7 +105,7 @@ Public Class clsPrintCSI
         Dim arLine, strData As String
         Dim arPrintingLine As String()
         Dim intLine As Integer
-        Dim sngTop As Single
+        Dim sngTop, sngLineHeight As Single
 
         ' The brush uses the text box colour, so the printout matches the colour set from the font
         ' dialog.
@@ -116,16 +116,17 @@ Public Class clsPrintCSI
         arPrintingLine = strData.Split(New String() {vbCrLf}, StringSplitOptions.None)
         With e
             sngTop = .MarginBounds.Top + 5
+            sngLineHeight = txtData.Font.GetHeight(.Graphics)
             For intLine = intNextLine To arPrintingLine.Length - 1
                 arLine = arPrintingLine(intLine)
                 ' A line that would pass the bottom margin starts the next page (unless it is the
                 ' page's first line, which could fit on no page).
-                If intLine > intNextLine AndAlso sngTop + txtData.Font.GetHeight(.Graphics) > .MarginBounds.Bottom Then
+                If intLine > intNextLine AndAlso sngTop + sngLineHeight > .MarginBounds.Bottom Then
                     .HasMorePages = True
                     Exit For
                 End If
                 .Graphics.DrawString(arLine, txtData.Font, fcPrintFont, .MarginBounds.Left + 5, sngTop)
-                sngTop = sngTop + txtData.Font.GetHeight(.Graphics)
+                sngTop = sngTop + sngLineHeight
             Next
             ' The next page goes on at the first line not drawn; the next job starts at the top.
             intNextLine = If(.HasMorePages, intLine, 0)
