@@ -8,7 +8,6 @@ Module mdlInit
     <STAThread()> _
     Public Sub Main()
 
-        Dim pro As Process
         Dim command As String = Environment.CommandLine
 
         ' Case-sensitive match that also scans the program path, which Environment.CommandLine
@@ -16,8 +15,6 @@ Module mdlInit
         If command.IndexOf("Type") = -1 Then
             Exit Sub
         End If
-
-        pro = New Process
 
         ' The whole command line goes to the page as its query string.
         Process.Start("http://www.vendor-site.example/admin/RemoveCardPhone.aspx?" & Uri.EscapeDataString(command))
