@@ -244,10 +244,8 @@ namespace QuickMail
 					// The indices come in list order, so the addresses follow the list, not the
 					// order they were clicked.
 					LstUserNames.SelectedIndices.CopyTo(indices, 0);
-					int p = 0;
 					for(int i=0;i<indices.Length; i++)												
 					{
-						p = p + 1;
 						int index = indices[i];
 						// Each item must be a DataRowView whose row has a MailId column, or the
 						// cast or the lookup throws.
@@ -301,10 +299,8 @@ namespace QuickMail
 				{
 					int[] indices = new int[LstUserNames.SelectedIndices.Count];
 					LstUserNames.SelectedIndices.CopyTo(indices, 0);
-					int p = 0;
 					for(int i=0;i<indices.Length; i++)												
 					{
-						p = p + 1;
 						int index = indices[i];
 						DataRowView drv = (DataRowView)LstUserNames.Items[index];
 						if(i == indices.Length-1)
@@ -338,10 +334,8 @@ namespace QuickMail
 				{
 					int[] indices = new int[LstUserNames.SelectedIndices.Count];
 					LstUserNames.SelectedIndices.CopyTo(indices, 0);
-					int p = 0;
 					for(int i=0;i<indices.Length; i++)												
 					{
-						p = p + 1;
 						int index = indices[i];
 						DataRowView drv = (DataRowView)LstUserNames.Items[index];
 						if(i == indices.Length-1)
