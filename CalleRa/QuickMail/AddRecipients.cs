@@ -246,10 +246,9 @@ namespace QuickMail
 					LstUserNames.SelectedIndices.CopyTo(indices, 0);
 					for(int i=0;i<indices.Length; i++)												
 					{
-						int index = indices[i];
 						// Each item must be a DataRowView whose row has a MailId column, or the
 						// cast or the lookup throws.
-						DataRowView drv = (DataRowView)LstUserNames.Items[index];
+						DataRowView drv = (DataRowView)LstUserNames.Items[indices[i]];
 						if(i == indices.Length-1)
 							strEmailAddress = strEmailAddress + drv.Row["MailId"].ToString();
 						else
@@ -301,8 +300,7 @@ namespace QuickMail
 					LstUserNames.SelectedIndices.CopyTo(indices, 0);
 					for(int i=0;i<indices.Length; i++)												
 					{
-						int index = indices[i];
-						DataRowView drv = (DataRowView)LstUserNames.Items[index];
+						DataRowView drv = (DataRowView)LstUserNames.Items[indices[i]];
 						if(i == indices.Length-1)
 							strEmailAddress = strEmailAddress + drv.Row["MailId"].ToString();
 						else
@@ -336,8 +334,7 @@ namespace QuickMail
 					LstUserNames.SelectedIndices.CopyTo(indices, 0);
 					for(int i=0;i<indices.Length; i++)												
 					{
-						int index = indices[i];
-						DataRowView drv = (DataRowView)LstUserNames.Items[index];
+						DataRowView drv = (DataRowView)LstUserNames.Items[indices[i]];
 						if(i == indices.Length-1)
 							strEmailAddress = strEmailAddress + drv.Row["MailId"].ToString();
 						else
