@@ -19,8 +19,8 @@ namespace QuickMail
 		private System.Windows.Forms.Button btnCc;
 		private System.Windows.Forms.Button btnBcc;
 		private System.Windows.Forms.Label LblMessageRecipients;
-		private System.Windows.Forms.Button txtMessageRecipientsOK;
-		private System.Windows.Forms.Button txtMessageRecipientsCancel;
+		private System.Windows.Forms.Button btnMessageRecipientsOK;
+		private System.Windows.Forms.Button btnMessageRecipientsCancel;
 		private System.Windows.Forms.ListBox LstUserNames;		
 		protected System.Windows.Forms.TextBox txtAddRecipientsTo;
 		private System.Windows.Forms.TextBox txtAddRecipientsCc;
@@ -71,8 +71,8 @@ namespace QuickMail
 			this.txtAddRecipientsCc = new System.Windows.Forms.TextBox();
 			this.txtAddRecipientsBcc = new System.Windows.Forms.TextBox();
 			this.LblMessageRecipients = new System.Windows.Forms.Label();
-			this.txtMessageRecipientsOK = new System.Windows.Forms.Button();
-			this.txtMessageRecipientsCancel = new System.Windows.Forms.Button();
+			this.btnMessageRecipientsOK = new System.Windows.Forms.Button();
+			this.btnMessageRecipientsCancel = new System.Windows.Forms.Button();
 			this.LstUserNames = new System.Windows.Forms.ListBox();
 			this.SuspendLayout();
 			// 
@@ -161,21 +161,21 @@ namespace QuickMail
 			this.LblMessageRecipients.TabIndex = 10;
 			this.LblMessageRecipients.Text = "Message Recipients";
 			// 
-			// txtMessageRecipientsOK
+			// btnMessageRecipientsOK
 			// 
-			this.txtMessageRecipientsOK.Location = new System.Drawing.Point(136, 240);
-			this.txtMessageRecipientsOK.Name = "txtMessageRecipientsOK";
-			this.txtMessageRecipientsOK.TabIndex = 11;
-			this.txtMessageRecipientsOK.Text = "OK";
-			this.txtMessageRecipientsOK.Click += new System.EventHandler(this.txtMessageRecipientsOK_Click);
+			this.btnMessageRecipientsOK.Location = new System.Drawing.Point(136, 240);
+			this.btnMessageRecipientsOK.Name = "btnMessageRecipientsOK";
+			this.btnMessageRecipientsOK.TabIndex = 11;
+			this.btnMessageRecipientsOK.Text = "OK";
+			this.btnMessageRecipientsOK.Click += new System.EventHandler(this.btnMessageRecipientsOK_Click);
 			// 
-			// txtMessageRecipientsCancel
+			// btnMessageRecipientsCancel
 			// 
-			this.txtMessageRecipientsCancel.Location = new System.Drawing.Point(216, 240);
-			this.txtMessageRecipientsCancel.Name = "txtMessageRecipientsCancel";
-			this.txtMessageRecipientsCancel.TabIndex = 12;
-			this.txtMessageRecipientsCancel.Text = "Cancel";
-			this.txtMessageRecipientsCancel.Click += new System.EventHandler(this.txtMessageRecipientsCancel_Click);
+			this.btnMessageRecipientsCancel.Location = new System.Drawing.Point(216, 240);
+			this.btnMessageRecipientsCancel.Name = "btnMessageRecipientsCancel";
+			this.btnMessageRecipientsCancel.TabIndex = 12;
+			this.btnMessageRecipientsCancel.Text = "Cancel";
+			this.btnMessageRecipientsCancel.Click += new System.EventHandler(this.btnMessageRecipientsCancel_Click);
 			// 
 			// LstUserNames
 			// 
@@ -191,8 +191,8 @@ namespace QuickMail
 			this.ClientSize = new System.Drawing.Size(424, 285);
 			this.Controls.AddRange(new System.Windows.Forms.Control[] {
 																		  this.LstUserNames,
-																		  this.txtMessageRecipientsCancel,
-																		  this.txtMessageRecipientsOK,
+																		  this.btnMessageRecipientsCancel,
+																		  this.btnMessageRecipientsOK,
 																		  this.LblMessageRecipients,
 																		  this.txtAddRecipientsBcc,
 																		  this.txtAddRecipientsCc,
@@ -271,12 +271,12 @@ namespace QuickMail
 		}
 		#endregion
 
-		#region txtMessageRecipientsOK_Click
+		#region btnMessageRecipientsOK_Click
 		/// <summary>
 		/// The box text is appended to the public fields, not assigned, so anything a caller set
 		/// there first stays in front. Cancel leaves the fields untouched.
 		/// </summary>
-		private void txtMessageRecipientsOK_Click(object sender, System.EventArgs e)
+		private void btnMessageRecipientsOK_Click(object sender, System.EventArgs e)
 		{
 			strAddrecipientsTo = strAddrecipientsTo + txtAddRecipientsTo.Text;
 			strAddrecipientsCc = strAddrecipientsCc + txtAddRecipientsCc.Text ;
@@ -353,8 +353,8 @@ namespace QuickMail
 		}
 		#endregion
         	
-		#region txtMessageRecipientsCancel_Click
-		private void txtMessageRecipientsCancel_Click(object sender, System.EventArgs e)
+		#region btnMessageRecipientsCancel_Click
+		private void btnMessageRecipientsCancel_Click(object sender, System.EventArgs e)
 		{
 			this.Close();
 		}
