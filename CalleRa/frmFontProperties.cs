@@ -60,7 +60,7 @@ namespace CalleRa
 		/// list falls back to the first entry, so a font of 10.5 points opens at 8 and a combined
 		/// style such as "Bold, Italic" opens at Regular.
 		/// </summary>
-		public frmFontProperties(System.Drawing.Font fSetFont1)
+		public frmFontProperties(System.Drawing.Font fCurrentFont)
 		{
 			//
 			// Required for Windows Form Designer support
@@ -68,11 +68,11 @@ namespace CalleRa
 			InitializeComponent();
 
 			//Populate the Font List based on the value sent in by the User
-			ShowFontList(fSetFont1.Name);
+			ShowFontList(fCurrentFont.Name);
 			//Populate the Font Styles based on the value sent in by the User
-			ShowFontStyles(fSetFont1.Style.ToString());
+			ShowFontStyles(fCurrentFont.Style.ToString());
 			//Populate the Font Sizes based on the value sent in by the User
-			ShowFontSizes(fSetFont1.Size.ToString());
+			ShowFontSizes(fCurrentFont.Size.ToString());
 			//Set the Fonts and their Properties
 			txtFontName.Text = LstFontList.SelectedItem.ToString();
 			txtFontStyle.Text = LstFontStyles.SelectedItem.ToString();
@@ -324,7 +324,7 @@ namespace CalleRa
 			//Add the Font Styles to the ArrayList
 			ar.Add("Regular");
 			// The text of these entries equals the FontStyle member names, which lets the
-			// constructor match fSetFont1.Style.ToString(). ChangeSampleLabel and BtnFontOK map
+			// constructor match fCurrentFont.Style.ToString(). ChangeSampleLabel and BtnFontOK map
 			// any entry other than the first four to Strikeout, so a new style here needs a branch
 			// in both.
 			ar.Add("Italic");
