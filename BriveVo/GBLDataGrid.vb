@@ -15,8 +15,6 @@ Public Class GBLDataGrid
 
     End Sub
 
-    Private m_intSelectedCount As Integer = 0
-    Private arrSelectedItems() As Integer
     Private m_intLastSelectedRow As Integer = -1
 
 #Region " Properties "
