@@ -166,7 +166,6 @@ Public Class clsDbConnector
     ''' </summary>
     ''' <remarks>by default this is a *.dbcon file</remarks>
     Public Sub Connect()
-        Dim objReg As New LorveTia.ClsRegistry
         Try
             With objConn
                 .ConnectionString = objStringBuilder.ToString()
@@ -321,8 +320,7 @@ Public Class clsDbConnector
                 objCmd.CommandType = CommandType.StoredProcedure
             End If
 
-            Dim objReader As System.Data.OleDb.OleDbDataReader = objCmd.ExecuteReader
-            Return objReader
+            Return objCmd.ExecuteReader
 
         Catch ex As Exception
             Throw (ex)
