@@ -11,7 +11,6 @@ Public Class clsFieldChooser
     Public Event OnClose(ByVal WasSaved As Boolean, ByVal Selected As clsContainer)
     Private WithEvents objFieldChooser As frmFieldChooser
     Private objSelectedContainer As clsContainer
-    Private objAvailibleContainer As clsContainer
     Public ReadOnly Property SelectedItems() As clsContainer
         Get
             Return objSelectedContainer
