@@ -71,12 +71,10 @@ Public Class clsFind
     End Sub
 
     Public Sub New()
-        Dim f As frmFind = New frmFind()
-        objFind = f
-        ctlDataEntry = f.CtlDataEntry1
-        btnRun = f.btnRun
-        btnCancel = f.btnCancel
-        f = Nothing
+        objFind = New frmFind()
+        ctlDataEntry = objFind.CtlDataEntry1
+        btnRun = objFind.btnRun
+        btnCancel = objFind.btnCancel
     End Sub
 
     Private Sub objFind_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles objFind.Activated
