@@ -45,9 +45,8 @@ Partial Public Class frmMessage
     ''' </summary>
     Private Sub chkShowError_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkShowError.CheckedChanged
 
-        Dim blnProp As Boolean = True
         pnlError.Visible = chkShowError.Checked
-        If pnlError.Visible = blnProp Then
+        If pnlError.Visible Then
             Me.Height = 352
         Else
             Me.Height = 216
