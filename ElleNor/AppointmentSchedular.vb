@@ -215,8 +215,6 @@ Public Class AppointmentSchedular
         Return DateAndTime.TimeValue(cmb.SelectedItem).TimeOfDay
     End Function
     Private Sub DoSave()
-        Dim blnRetval As Boolean = True
-
         Try
             If IsValid() = False Then Exit Sub
 
@@ -233,8 +231,7 @@ Public Class AppointmentSchedular
                 .Location = txtLocation.Text
                 .AllDay = chkAllDayEvent.Checked
                 .BackColor = ctlColoredCombo.SelectedColor
-                ' blnRetval is always True, so this only tests whether the box is checked.
-                If chkReminder.Checked = blnRetval Then
+                If chkReminder.Checked = True Then
                     ' The stored reminder comes from the container built in Init, looked up by
                     ' the selected combo item. The combo entries and the container must stay
                     ' in step.
@@ -246,7 +243,7 @@ Public Class AppointmentSchedular
                 If ctlShared.Checked = True Then
                     .Owner = "ALL"
                 Else
-                    .Owner = System.Environment.UserName.ToString
+                    .Owner = System.Environment.UserName
                 End If
             End With
 
@@ -265,9 +262,7 @@ Public Class AppointmentSchedular
     Private Sub chkAllDayEvent_CheckedChanged(ByVal sender As Object, _
                                     ByVal e As System.EventArgs) _
                                     Handles chkAllDayEvent.CheckedChanged
-        Dim blnRetVal As Boolean = True
-
-        If chkAllDayEvent.Checked = blnRetVal Then
+        If chkAllDayEvent.Checked = True Then
             cmbEndTime.Visible = False
             cmbStartTime.Visible = False
         Else

@@ -52,17 +52,14 @@ Public Class RecurrenceChoises
     End Property
 
     Public Sub Init()
-        Dim objLocal As frmRecurrenceChoises
-
         Me.objfrmRecurrenceChoises = New frmRecurrenceChoises
 
-        objLocal = objfrmRecurrenceChoises
-        rbnOccurrence = objLocal.rbnOccurrence
-        rbnSeries = objLocal.rbnSeries
-        PictureBox1 = objLocal.PictureBox1
-        lblMessage = objLocal.lblMessage
-        btnOk = objLocal.btnOk
-        btnCancel = objLocal.btnCancel
+        rbnOccurrence = objfrmRecurrenceChoises.rbnOccurrence
+        rbnSeries = objfrmRecurrenceChoises.rbnSeries
+        PictureBox1 = objfrmRecurrenceChoises.PictureBox1
+        lblMessage = objfrmRecurrenceChoises.lblMessage
+        btnOk = objfrmRecurrenceChoises.btnOk
+        btnCancel = objfrmRecurrenceChoises.btnCancel
 
     End Sub
 
@@ -79,13 +76,12 @@ Public Class RecurrenceChoises
 
     Private Sub btnOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOk.Click
         Const METHOD_NAME As String = "btnOk_Click"
-        Dim blnResult As Boolean = True
 
         Try
             objfrmRecurrenceChoises.Close()
             ' Anything other than the occurrence button being checked, including neither being
             ' checked, counts as the series.
-            If rbnOccurrence.Checked = blnResult Then
+            If rbnOccurrence.Checked = True Then
                 m_rv = ReturnValue.rvOccurrence
             Else
                 m_rv = ReturnValue.rvSeries

@@ -113,7 +113,6 @@ Namespace Calendar
         End Sub
 
         Public Shadows Function Clone() As Appointment
-            Clone = New Appointment()
             Clone = MyBase.Clone()
             With Me
                 Clone.BackColor = .BackColor
@@ -154,7 +153,7 @@ Namespace Calendar
                     If decTo > 0 Then
                         ' Minutes left until the start. Example: now 09:00, start 10:30, so decTo
                         ' = 5,400,000 ms and this is 90.
-                        m_intCurrentReminder = decTo / 60000
+                        m_intCurrentReminder = decTo / TICKS_IN_MINUTE
                         ' Subtracts the lead time. With a 15-minute reminder, 5,400,000 - 900,000
                         ' = 4,500,000 ms, which is 75 minutes.
                         decTo = decTo - (m_intReminder * TICKS_IN_MINUTE)
