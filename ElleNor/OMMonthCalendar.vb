@@ -102,7 +102,7 @@ Public Class OMMonthCalendar
         ' overflowed the first page into the next one, and must be cleared when the job ends.
         Static intNextDayNo As Long = 0
         Static ar_lngEndDayNo() As Long
-        Dim arr_lngEndDayNo() As Integer
+        Dim arrColumnX() As Integer
         Dim g As Graphics
         Dim x As Integer
         Dim y As Integer
@@ -124,12 +124,12 @@ Public Class OMMonthCalendar
             For i = intNextDayNo To arrLabels.Length - 1
                 With arrLabels(i)
                     ' On the continuation page, labels are packed from the left margin. y is the
-                    ' running offset, and arr_lngEndDayNo records where each carried column
+                    ' running offset, and arrColumnX records where each carried column
                     ' starts.
                     If blnPrintDaysOfWeek Then
                         rect = New Rectangle(e.MarginBounds.X + y, e.MarginBounds.Y + .Location.Y, .Width, .Height)
-                        ReDim Preserve arr_lngEndDayNo(i - intNextDayNo)
-                        arr_lngEndDayNo(i - intNextDayNo) = y
+                        ReDim Preserve arrColumnX(i - intNextDayNo)
+                        arrColumnX(i - intNextDayNo) = y
                     Else
                         rect = New Rectangle(e.MarginBounds.X + .Location.X, e.MarginBounds.Y + .Location.Y, .Width, .Height)
                         ' On the first page, y takes the on-screen X so the text drawn below lands
@@ -178,7 +178,7 @@ Public Class OMMonthCalendar
                     Else
                         y = (ar_lngEndDayNo(i) Mod 7) - intNextDayNo
                     End If
-                    arrDaysContorls(ar_lngEndDayNo(i)).Print(e, e.MarginBounds.X + arr_lngEndDayNo(y Mod intNextDayNo))
+                    arrDaysContorls(ar_lngEndDayNo(i)).Print(e, e.MarginBounds.X + arrColumnX(y Mod intNextDayNo))
                 Next
 
                 'Reset the class level variables

@@ -1,7 +1,7 @@
 Imports EvmeDor
 Imports CalvoRa.clsMessaging
 Public Class Reminder
-    Private WithEvents objReminder As frmReminder
+    Private WithEvents objfrmReminder As frmReminder
     Private WithEvents cmbReminder As ComboBox
     Private WithEvents lblLocation As Label
     Private WithEvents btnSnooze As Button
@@ -69,18 +69,18 @@ Public Class Reminder
     End Property
     Public Sub Show()
         ' Blocks until the form closes.
-        objReminder.ShowDialog(Nothing)
-        objReminder.Dispose()
+        objfrmReminder.ShowDialog(Nothing)
+        objfrmReminder.Dispose()
     End Sub
     ''' <summary>
     ''' Must run before Appointment or Show, because it creates the form and wires the controls they
     ''' use.
     ''' </summary>
     Public Sub Init()
-        objReminder = New frmReminder
+        objfrmReminder = New frmReminder
         objContainer = New clsContainer
         blnIsClosing = False
-        With objReminder
+        With objfrmReminder
             lblLocation = .lblLocation
             lblStartDate = .lblStartDate
             lblSubject = .lblSubject
@@ -107,7 +107,7 @@ Public Class Reminder
         ' Set before Close so the Closed handler does not raise OnDismiss a second time.
         blnIsClosing = True
         RaiseEvent OnDismiss()
-        objReminder.Close()
+        objfrmReminder.Close()
     End Sub
 
     Private Sub btnSnooze_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSnooze.Click
@@ -120,14 +120,14 @@ Public Class Reminder
         ' Set before Close so a snooze is not also reported as a dismissal by the Closed handler.
         blnIsClosing = True
         RaiseEvent OnSnooze(objContainer.Item(cmbReminder.SelectedItem))
-        objReminder.Close()
+        objfrmReminder.Close()
     End Sub
 
     ''' <summary>
     ''' Closing through the window frame never passes through a button handler, so this reports that
     ''' close as a dismissal.
     ''' </summary>
-    Private Sub objReminder_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles objReminder.Closed
+    Private Sub objfrmReminder_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles objfrmReminder.Closed
         If blnIsClosing = False Then
             RaiseEvent OnDismiss()
         End If
