@@ -7,7 +7,7 @@ Imports CalvoRa.ExceptionHandler
 
 #End Region
 
-#Region "Class clsControler(part 3 of 8)"
+#Region "Class clsControler"
 
 Partial Public Class clsControler
 
