@@ -55,7 +55,7 @@ Public Class clsCards
     ''' "Card_42" gives 42. A suffix that is not a number makes the conversion throw.
     ''' </summary>
     Private Function GetCardID() As Integer
-        Return CType(CType(CType(ctlCards.SelectedTab, System.Windows.Forms.Control).Name, String).Substring(CType(CType(ctlCards.SelectedTab, System.Windows.Forms.Control).Name, String).IndexOf("_") + 1), Integer)
+        Return CType(ctlCards.SelectedTab.Name.Substring(ctlCards.SelectedTab.Name.IndexOf("_") + 1), Integer)
     End Function
 
     Public Sub AddCard(ByVal AvailibleContainer As EvmeDor.clsContainer, ByVal SelectedContainer As EvmeDor.clsContainer)
@@ -285,8 +285,8 @@ Public Class clsCards
                     End With
                     ctlCards.Update()
                     ctlCards.SelectedTab = tabModified
-                    DirectCast(ctlCards.SelectedTab, System.Windows.Forms.Control).Controls.AddRange(New System.Windows.Forms.Control() {Me.ctlForm.grdContacts})
-                    DirectCast(ctlCards.SelectedTab, System.Windows.Forms.Control).Controls.Item(0).Visible = True
+                    ctlCards.SelectedTab.Controls.AddRange(New System.Windows.Forms.Control() {Me.ctlForm.grdContacts})
+                    ctlCards.SelectedTab.Controls.Item(0).Visible = True
                     ' The row added above is the last row of the table, so its ID is the one
                     ' just read back.
                     RaiseEvent OnAfterCardCreated(CType(dsCards.Tables(CARDS_TABLE).Rows(dsCards.Tables(CARDS_TABLE).Rows.Count - 1)("ID"), Integer), Selected)

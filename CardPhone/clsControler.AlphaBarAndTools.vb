@@ -54,7 +54,7 @@ Partial Public Class clsControler
                 CastGridColumns(grdContacts.DataSource.Columns)
                 ' Grid column N maps to table column N + 3, so grid column 0 sorts by table column
                 ' 3.
-                strFieldName = .Columns(3 + grdContacts.CurrentCell.ColumnNumber).ColumnName
+                strFieldName = .Columns(FIELDS_TO_SKIP + grdContacts.CurrentCell.ColumnNumber).ColumnName
                 .DefaultView.Sort = strFieldName
                 ' The index returned by Find below is used as a grid row, so the grid's view must
                 ' sort exactly like dtContacts.DefaultView.

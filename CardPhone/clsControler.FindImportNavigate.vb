@@ -32,10 +32,10 @@ Partial Public Class clsControler
             With objFind
                 .Init()
 
-                If CType(enmCurrentPanel, CurrentPanel) = CurrentPanel.cpContacts Then
+                If enmCurrentPanel = CurrentPanel.cpContacts Then
                     ' One find field per grid column, keyed by its index. CtlDataEntry1.Fields
                     ' needs at least as many items as the grid has columns.
-                    For i As Integer = CType(0, Integer) To CType(grdContacts.DataSource.Columns.Count() - 1, Integer)
+                    For i As Integer = 0 To CType(grdContacts.DataSource.Columns.Count() - 1, Integer)
                         objFieldItem = New BriveVo.ctlField
                         objFieldItem.Field = CtlDataEntry1.Fields().Item(i).Field
                         objFieldItem.Caption = CtlDataEntry1.Fields().Item(i).Caption
@@ -145,7 +145,7 @@ Partial Public Class clsControler
         ' logged here and passed on to the caller.
         If RunFind And FindString <> "" Then
             Try
-                If CType(enmCurrentPanel, CurrentPanel) = CurrentPanel.cpContacts Then
+                If enmCurrentPanel = CurrentPanel.cpContacts Then
                     FindContact(FindString, Fields)
                 Else
                     FindAppointment(FindString, Fields)
@@ -175,7 +175,7 @@ Partial Public Class clsControler
             ' configuration files untouched.
             If ctlFileDialog.ShowDialog() = DialogResult.OK Then strFile = ctlFileDialog.FileName
             If strFile <> "" Then
-                If CType(enmCurrentPanel, CurrentPanel) = CurrentPanel.cpContacts Then
+                If enmCurrentPanel = CurrentPanel.cpContacts Then
                     xmlDoc = New XmlDocument()
                     xmlDoc.Load(strCurrentDir & "/Config.dbcon")
                     xndItem = xmlDoc.SelectSingleNode("Connections/connection/DataSource")
@@ -228,7 +228,7 @@ Partial Public Class clsControler
                 If Not objFile Is Nothing Then
                     objStreamReader = New StreamReader(objFile)
 
-                    If CType(enmCurrentPanel, CurrentPanel) = CurrentPanel.cpCalendar Then
+                    If enmCurrentPanel = CurrentPanel.cpCalendar Then
                         Me.frmContacts.Cursor = Cursors.WaitCursor
                         ' For the calendar, the whole stream, including the header, goes to the
                         ' calendar control.
@@ -316,7 +316,7 @@ Partial Public Class clsControler
                         drNew("CardID") = objCards.selectedCardID
                         ' Clears every column from index 3 on. The ID, Owner and CardID values set
                         ' above are only kept while they sit in the first three columns.
-                        For i = 3 To CType(drNew.ItemArray().Length - 1, Integer)
+                        For i = FIELDS_TO_SKIP To drNew.ItemArray().Length - 1
                             drNew(i) = ""
                         Next
 
@@ -488,7 +488,7 @@ Partial Public Class clsControler
 
     Private Sub mnuContact_Notes_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuContact_Notes.Click
         Try
-            If CType(enmCurrentPanel, CurrentPanel) = CurrentPanel.cpContacts Then
+            If enmCurrentPanel = CurrentPanel.cpContacts Then
                 If grdContacts.CurrentRowIndex = -1 Then
 
 
@@ -560,7 +560,7 @@ Partial Public Class clsControler
 
             ' If the saved row is past the end of the reloaded rows, selection falls back to row
             ' 0. For example, row 7 was saved but only 5 rows remain.
-            If CType(dgcContact.DataSource, DataTable).Rows.Count < intCurrentID + CType(1, Long) Then
+            If CType(dgcContact.DataSource, DataTable).Rows.Count < intCurrentID + 1 Then
                 dgcContact.CurrentRowIndex = 0
                 dgcContact.Select(0)
             Else

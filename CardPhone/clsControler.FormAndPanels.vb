@@ -152,7 +152,7 @@ Partial Public Class clsControler
 
         ' Captured once here, so later changes to the working directory do not move the calendar
         ' folder used by btnShowCalendar_Click.
-        strCurrentDir = Environment.CurrentDirectory.ToString
+        strCurrentDir = Environment.CurrentDirectory
 
         ' Runs only after every control reference above is set, so the parameterless Init can use
         ' them.

@@ -98,7 +98,7 @@ Public Class clsSettings
 
             ' This default is relative to the working directory and is set before the INI file is
             ' read, so it stays whenever the ReminderSound entry is empty.
-            ctlReminderSound.Text = Environment.CurrentDirectory.ToString + "\Calendar\reminder.wav"
+            ctlReminderSound.Text = Environment.CurrentDirectory + "\Calendar\reminder.wav"
 
             objIni = New INIActivator()
             With objIni
@@ -236,9 +236,9 @@ Public Class clsSettings
         With Me.dlgColor
             .Color = System.Drawing.Color.FromArgb(m_intGridRowColor)
             If .ShowDialog() = Windows.Forms.DialogResult.OK Then
-                ' ToArgb is turned into a string and converted back to Integer. For example,
-                ' opaque red is stored as -65536.
-                m_intGridRowColor = .Color.ToArgb.ToString
+                ' ToArgb gives the colour as an Integer. For example, opaque red is stored as
+                ' -65536.
+                m_intGridRowColor = .Color.ToArgb
                 txtRowColor.BackColor = System.Drawing.Color.FromArgb(m_intGridRowColor)
             End If
         End With
@@ -248,7 +248,7 @@ Public Class clsSettings
         With Me.dlgColor
             .Color = System.Drawing.Color.FromArgb(m_intGridAlternateRowColor)
             If .ShowDialog() = Windows.Forms.DialogResult.OK Then
-                m_intGridAlternateRowColor = .Color.ToArgb.ToString
+                m_intGridAlternateRowColor = .Color.ToArgb
                 txtAlternateRowColor.BackColor = System.Drawing.Color.FromArgb(m_intGridAlternateRowColor)
             End If
         End With
@@ -258,7 +258,7 @@ Public Class clsSettings
         With Me.dlgColor
             .Color = System.Drawing.Color.FromArgb(m_intGridHeaderColor)
             If .ShowDialog() = Windows.Forms.DialogResult.OK Then
-                m_intGridHeaderColor = .Color.ToArgb.ToString
+                m_intGridHeaderColor = .Color.ToArgb
                 txtHeaderColor.BackColor = System.Drawing.Color.FromArgb(m_intGridHeaderColor)
             End If
         End With
