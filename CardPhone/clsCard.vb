@@ -20,9 +20,6 @@ Public Class clsCard
         mdNew = 2
     End Enum
 
-    Private objSelectedContainer As EvmeDor.clsContainer
-    Private objAvailibleContainer As EvmeDor.clsContainer
-
     Private ctlHelpProvider As HelpProvider
     Private mdMode As Mode
     Private drCurrent As DataRow
@@ -52,7 +49,6 @@ Public Class clsCard
                 InitForm()
             End If
             drCurrent = Value
-            Dim objTable As Object() = drCurrent.ItemArray
             ' Set CurrentMode before CurrentRow. Edit mode reads CardCaption and Owner from the
             ' row, and both must hold non-null strings for CStr. New mode writes shared and
             ' AutoSync defaults into the row.

@@ -268,7 +268,6 @@ Partial Public Class clsControler
     End Sub
 
     Private Sub mnuToolsExport_CFI_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuToolsExport_CFI.Click
-        Dim dtContacts As DataTable
         Dim intCol As Integer
         Dim fs As System.IO.Stream
         Dim sw As System.IO.StreamWriter
@@ -291,8 +290,6 @@ Partial Public Class clsControler
                     If enmCurrentPanel = CurrentPanel.cpCalendar Then
                         ctlCalendar.ExportToFile(sw, True)
                     Else
-                        dtContacts = DirectCast(grdContacts.DataSource, DataTable)
-
                         'Get The Header
                         For intCol = 0 To CtlDataEntry1.Fields.Count - 1
                             strLine &= CsvValue(CtlDataEntry1.Fields(intCol).Caption) & ","

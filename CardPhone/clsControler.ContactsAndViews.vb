@@ -473,14 +473,11 @@ Partial Public Class clsControler
         Dim lngCount As Integer
         Dim objField As BriveVo.ctlField
         Dim objGeneral As New DBConnector.clsGeneral
-        Dim objGeneralCol As DBConnector.clsGeneral
 
         Try
             ' The data entry panel is refilled only when the row changes; moving between cells of
             ' the same row skips the reload.
             If intCurrentGridRow <> grdContacts.CurrentRowIndex Then
-                objGeneralCol = New DBConnector.clsGeneral
-
                 intCurrentGridRow = grdContacts.CurrentRowIndex
 
                 '** Clean up the DataEntry

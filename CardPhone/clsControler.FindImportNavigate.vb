@@ -529,15 +529,13 @@ Partial Public Class clsControler
 
 
     Private Sub objCards_OnSyncRequest() Handles objCards.OnSyncRequest
-        Const REFRESH_DATA As Boolean = True
-
         Dim intCurrentID As Long
         Dim strSort As String
         Dim dgcContact As BriveVo.GBLDataGrid
 
         Try
             ' No sync is done while the custom fields editor or the contact window is open.
-            If objCustomFields IsNot Nothing AndAlso objCustomFields.IsOpen = REFRESH_DATA Then Exit Sub
+            If objCustomFields IsNot Nothing AndAlso objCustomFields.IsOpen Then Exit Sub
             If objContact IsNot Nothing AndAlso objContact.Form.Visible Then Exit Sub
 
             dgcContact = grdContacts

@@ -531,7 +531,6 @@ Partial Public Class clsControler
         ' it.
         Static vtCurrent As ViewType = ViewType.vtAll
         Dim ds As DataSet
-        Dim blnFilterSet As Boolean = True
         Try
 
             Dim strView As String = "select " & GetFieldsInView() & " from Contacts where CardID = " & objCards.selectedCardID
@@ -567,9 +566,8 @@ Partial Public Class clsControler
             ' This makes the next Add rebuild clsContact against the newly loaded tables.
             blnInitContact = True
             ds = Nothing
-            ' blnFilterSet is always True, so the timer is restarted only when it was already
-            ' running.
-            If objCards.CardTimer.Enabled = blnFilterSet Then
+            ' The timer is restarted only when it was already running.
+            If objCards.CardTimer.Enabled Then
                 objCards.CardTimer.Stop()
                 objCards.CardTimer.Start()
             End If

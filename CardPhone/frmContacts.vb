@@ -25,26 +25,6 @@ Public Class frmContacts
 
 #Region " Vars "
 
-    Private WithEvents objContact As clsContact
-    Private WithEvents objCustomFields As clsCustomFields
-    Private WithEvents objFieldsChooser As clsFieldChooser
-    Private WithEvents objCards As clsCards
-    Private WithEvents objFind As SelvaNix.clsFind
-    Private WithEvents objSettings As clsSettings
-
-    Private objFieldsViewContainer As EvmeDor.clsContainer
-    Private objFieldsAvailContainer As EvmeDor.clsContainer
-    Private objNotes As clsNotes
-    Private lngSelectedViewID As Long
-    Private blnInitContact As Boolean
-    ''' <summary>
-    ''' -1 means no grid row is current yet.
-    ''' </summary>
-    Private intCurrentGridRow As Integer = -1
-    Private strCurrentGridColumn As String
-
-    Private Const CLASS_NAME As String = "frmContacts"
-    Dim blnRegistered As Boolean = False
     Dim objControler As clsControler
 
 #End Region
