@@ -290,7 +290,7 @@ Partial Public Class clsControler
     Private Sub mnuContactMapAddress_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuContactMapAddress.Click
         Dim i As Integer
         Dim strAddress As String = ""
-        Dim strCity, strCountry, strState, strZipCode, strFullAddress, strUrl, strZipCity As String
+        Dim strCity, strCountry, strState, strZipCode, strUrl, strZipCity As String
         Try
             With CtlDataEntry1.Fields()
                 For i = 0 To .Count - 1

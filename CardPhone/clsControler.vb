@@ -68,11 +68,6 @@ Partial Public Class clsControler
    Private WithEvents btnShowCalendar As System.Windows.Forms.Button
    Private WithEvents btnShowContacts As System.Windows.Forms.Button
    Private WithEvents ctlCalendar As ElleNor.CalendarViewer
-   ''' <summary>
-   ''' A form shows only one MainMenu at a time through its Menu property, so this calendar menu and
-   ''' mnuContacts are separate menus, not merged ones.
-   ''' </summary>
-   Private WithEvents mnuCalendar As System.Windows.Forms.MainMenu
    Private WithEvents mnuAddAppointments As MenuItem
    Private WithEvents mnuEditAppointments As MenuItem
    Private WithEvents mnuDeleteAppointments As MenuItem
@@ -112,14 +107,11 @@ Partial Public Class clsControler
    Friend WithEvents mnuCards As System.Windows.Forms.MenuItem
    Friend WithEvents OpenFileDialog1 As System.Windows.Forms.OpenFileDialog
    Friend WithEvents btnEmail As System.Windows.Forms.Button
-   Friend WithEvents DataGridTableStyle2 As System.Windows.Forms.DataGridTableStyle
    Friend WithEvents imlCards As System.Windows.Forms.ImageList
    Friend WithEvents MenuItem6 As System.Windows.Forms.MenuItem
    Friend WithEvents mnuContact_URL As System.Windows.Forms.MenuItem
-   Friend WithEvents DataGridTableStyle1 As System.Windows.Forms.DataGridTableStyle
    Friend WithEvents pnlFields As System.Windows.Forms.Panel
    Friend WithEvents mnuToolsReports_Contacts As System.Windows.Forms.MenuItem
-   Friend WithEvents lblRecords As System.Windows.Forms.Label
    Friend WithEvents mnuContact_Notes As System.Windows.Forms.MenuItem
    Friend WithEvents mnuHelp_About As System.Windows.Forms.MenuItem
    Friend WithEvents btnExit As System.Windows.Forms.Button

@@ -26,8 +26,6 @@ Public Class clsSettings
     Private m_intGridHeaderColor As Integer
     Private m_intGridFont As Font
     Private m_intScreenSplit As Integer
-    Private m_strEMail As String
-    Private m_strSMTP As String
     Private objIni As GBLINI.INIActivator
     'Variable Pointing to the Form
     Private objSettings As frmSettings
