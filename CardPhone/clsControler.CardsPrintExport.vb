@@ -35,7 +35,7 @@ Partial Public Class clsControler
 
 #Region "Sub Routines"
     Private Sub mnuCards_Add_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuCards_Add.Click
-        Dim conRetFieldNames As New EvmeDor.clsContainer
+        Dim conAvailFields As New EvmeDor.clsContainer
         Dim conviewFields As New EvmeDor.clsContainer
         Dim intIndex As Integer
         Try
@@ -52,10 +52,10 @@ Partial Public Class clsControler
             For intIndex = 0 To objFieldsAvailContainer.Count - 1
                 dtFields.DefaultView.RowFilter = ""
                 dtFields.DefaultView.RowFilter = "FieldName = '" & objFieldsAvailContainer.Item(intIndex) & "'"
-                conRetFieldNames.Add(dtFields.DefaultView(0).Row("FieldCaption"), CStr(dtFields.DefaultView(0).Row("ID")))
+                conAvailFields.Add(dtFields.DefaultView(0).Row("FieldCaption"), CStr(dtFields.DefaultView(0).Row("ID")))
             Next
             dtFields = Nothing
-            objCards.AddCard(conRetFieldNames, conviewFields)
+            objCards.AddCard(conAvailFields, conviewFields)
         Catch ex As Exception
             ExceptionHandler.LogError(ex, "CardPhone", CLASS_NAME, "mnuCards_Add_Click")
             ShowError("Failed to add the card, please reopen the application.", "CardPhone")
@@ -216,7 +216,7 @@ Partial Public Class clsControler
     End Sub
 
     Private Sub mnuToolsExport_Contacts_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuToolsExport_Contacts.Click
-        Dim dtContacts As DataTable
+        Dim dtGrid As DataTable
         Dim intCol As Integer
         Dim intRow As Integer
         Dim fs As System.IO.Stream
@@ -231,24 +231,24 @@ Partial Public Class clsControler
                 If Not fs Is Nothing Then
                     frmContacts.Cursor = Cursors.WaitCursor
 
-                    dtContacts = DirectCast(grdContacts.DataSource, DataTable)
+                    dtGrid = DirectCast(grdContacts.DataSource, DataTable)
                     sw = New IO.StreamWriter(fs)
                     If enmCurrentPanel = CurrentPanel.cpCalendar Then
                         ' In the calendar panel the calendar control writes the file itself. This
                         ' export passes False, and the single item export passes True.
                         ctlCalendar.ExportToFile(sw, False)
                     Else
-                        For intCol = 0 To dtContacts.Columns.Count - 1
+                        For intCol = 0 To dtGrid.Columns.Count - 1
                             ' strLine starts as Nothing, and &= treats it as an empty string. A
                             ' table with no columns leaves it empty, and Substring then throws.
-                            strLine &= CsvValue(dtContacts.Columns(intCol).ColumnName) & ","
+                            strLine &= CsvValue(dtGrid.Columns(intCol).ColumnName) & ","
                         Next
                         strLine = strLine.Substring(0, strLine.Length - 1)
                         sw.WriteLine(strLine)
-                        For intRow = 0 To dtContacts.Rows.Count - 1
+                        For intRow = 0 To dtGrid.Rows.Count - 1
                             strLine = ""
-                            For intCol = 0 To dtContacts.Columns.Count - 1
-                                strLine &= CsvValue(dtContacts.Rows(intRow).Item(intCol) & "") & ","
+                            For intCol = 0 To dtGrid.Columns.Count - 1
+                                strLine &= CsvValue(dtGrid.Rows(intRow).Item(intCol) & "") & ","
                             Next
                             strLine = strLine.Substring(0, strLine.Length - 1)
                             sw.WriteLine(strLine)
@@ -383,12 +383,12 @@ Partial Public Class clsControler
         Dim lngRowHeigth As Long
         Dim lngRemainWid As Long
         Dim g As System.Drawing.Graphics
-        Dim dtContacts As DataTable
-        Dim clsGeneral As DBConnector.clsGeneral
+        Dim dtGrid As DataTable
+        Dim objGeneral As DBConnector.clsGeneral
 
 
         Try
-            clsGeneral = New DBConnector.clsGeneral
+            objGeneral = New DBConnector.clsGeneral
 
             lngRemainWid = e.PageSettings.Bounds.Width - e.MarginBounds.X
             'Heigth 
@@ -397,27 +397,27 @@ Partial Public Class clsControler
 
             g = e.Graphics
 
-            dtContacts = DirectCast(grdContacts.DataSource, DataTable)
+            dtGrid = DirectCast(grdContacts.DataSource, DataTable)
 
-            lngRowHeigth = (dtContacts.Rows.Count + 1) * 40
+            lngRowHeigth = (dtGrid.Rows.Count + 1) * 40
             'Check the Height
             If lngRowHeigth > lngHeight - 70 Then lngRowHeigth = lngHeight - 70
             'Width 
-            lngWid = CLng(((lngRemainWid) - 70) / dtContacts.Columns.Count)
+            lngWid = CLng(((lngRemainWid) - 70) / dtGrid.Columns.Count)
 
             'Draw the Borders
-            g.DrawRectangle(New Pen(Color.Black), New Rectangle(35, 35, (CInt(lngWid * dtContacts.Columns.Count)), CInt(lngRowHeigth)))
+            g.DrawRectangle(New Pen(Color.Black), New Rectangle(35, 35, (CInt(lngWid * dtGrid.Columns.Count)), CInt(lngRowHeigth)))
             g.DrawLine(New Pen(Color.Black), CSng(35), CSng(75), CSng(lngRemainWid - 70), CSng(75))
-            For intIndex = 0 To dtContacts.Columns.Count - 1
+            For intIndex = 0 To dtGrid.Columns.Count - 1
                 g.DrawLine(New Pen(Color.Black), 35 + (intIndex + 1) * lngWid, 35, 35 + (intIndex + 1) * lngWid, lngRowHeigth + 35)
-                g.DrawString(dtContacts.Columns(intIndex).ColumnName, New Font(grdContacts.Font.FontFamily, CSng(14), FontStyle.Bold), New SolidBrush(Color.Black), intIndex * lngWid + 35 + 1, 54)
+                g.DrawString(dtGrid.Columns(intIndex).ColumnName, New Font(grdContacts.Font.FontFamily, CSng(14), FontStyle.Bold), New SolidBrush(Color.Black), intIndex * lngWid + 35 + 1, 54)
             Next
 
             e.HasMorePages = False
             ' Row n of this page sits at y = 40 * (n + 1) + 54 and ends 40 * (n + 2) below the
             ' box's top, 14 less than y. With a 1100 high page and a top margin of 100, lngHeight
             ' is 1000 and the cap is 930, so row 22 (y = 974) is the first that does not fit.
-            For lngRowIndex = Index To dtContacts.Rows.Count - 1
+            For lngRowIndex = Index To dtGrid.Rows.Count - 1
                 lngHeight = CLng(40 * (lngRowIndex + 1 - Index) + 54)
                 'Draw the Rows Lines
                 g.DrawLine(New Pen(Color.Black), CSng(35), CSng(40 * (lngRowIndex + 1 - Index) + 35), CSng(lngRemainWid - 35), CSng(40 * (lngRowIndex + 1 - Index) + 35))
@@ -428,8 +428,8 @@ Partial Public Class clsControler
                     Exit For
                 End If
                 'Print Columns Data
-                For intIndex = 0 To dtContacts.Columns.Count - 1
-                    g.DrawString(clsGeneral.DBValueToStr(dtContacts.Rows(CInt(lngRowIndex)).Item(intIndex)), grdContacts.Font, New SolidBrush(Color.Black), intIndex * lngWid + 35 + 1, lngHeight)
+                For intIndex = 0 To dtGrid.Columns.Count - 1
+                    g.DrawString(objGeneral.DBValueToStr(dtGrid.Rows(CInt(lngRowIndex)).Item(intIndex)), grdContacts.Font, New SolidBrush(Color.Black), intIndex * lngWid + 35 + 1, lngHeight)
                 Next
             Next
             Index = lngRowIndex

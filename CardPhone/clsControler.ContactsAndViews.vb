@@ -75,18 +75,18 @@ Partial Public Class clsControler
         ' Returns Nothing when no row is selected, so callers check CurrentRowIndex = -1 before
         ' reading Length. Indices are collected in ascending order.
         Dim i As Long
-        Dim s() As Integer
-        Dim c As Integer
+        Dim aintSelected() As Integer
+        Dim intCount As Integer
 
         For i = 0 To dtContacts.Rows.Count - 1
             If grdContacts.IsSelected(i) Then
-                ReDim Preserve s(c)
-                s(c) = i
-                c += 1
+                ReDim Preserve aintSelected(intCount)
+                aintSelected(intCount) = i
+                intCount += 1
             End If
         Next
 
-        GridSelectedIndices = s
+        GridSelectedIndices = aintSelected
     End Function
 
     '*******************************************************
@@ -303,8 +303,8 @@ Partial Public Class clsControler
         Dim objGeneral As DBConnector.clsGeneral
         Dim strEmail As String
         Dim strMailTo As String
-        Dim l As Integer
-        Dim strFirstName As String
+        Dim intIndex As Integer
+        Dim strContactEmail As String
         Try
             If enmCurrentPanel = CurrentPanel.cpContacts Then
 
@@ -328,9 +328,9 @@ Partial Public Class clsControler
                         Exit Sub
                     End If
                 Else
-                    For l = 0 To aintSelected.Length - 1
-                        strFirstName = objGeneral.DBValueToStr(dtContacts.DefaultView(aintSelected(l))("EMail"))
-                        If strFirstName <> "" Then strEmail = strEmail & strFirstName & ";"
+                    For intIndex = 0 To aintSelected.Length - 1
+                        strContactEmail = objGeneral.DBValueToStr(dtContacts.DefaultView(aintSelected(intIndex))("EMail"))
+                        If strContactEmail <> "" Then strEmail = strEmail & strContactEmail & ";"
                     Next
 
                     If strEmail = "" Then

@@ -215,7 +215,7 @@ Partial Public Class clsControler
         Dim intItem As Integer
         Dim i As Integer
         Dim intMaxIndex As Integer = 0
-        Dim intGroupID As Long
+        Dim lngNextID As Long
         Dim rdData As OleDbDataReader
         Dim drNew As DataRow
         Dim objGen As DBConnector.clsGeneral
@@ -251,7 +251,7 @@ Partial Public Class clsControler
                     rdData.Read()
                     ' New IDs continue from the current maximum. If max(ID) is 41, imported rows
                     ' get 42, 43 and so on, one per line.
-                    intGroupID = objGen.DBValueToLong(rdData.GetValue(0)) + 1
+                    lngNextID = objGen.DBValueToLong(rdData.GetValue(0)) + 1
                     rdData.Close()
 
                     objName = CsvFields(strLine)
@@ -310,8 +310,8 @@ Partial Public Class clsControler
                         ReDim Preserve objName(intMaxIndex)
 
                         drNew = dtContacts.NewRow()
-                        drNew("ID") = intGroupID
-                        intGroupID += 1
+                        drNew("ID") = lngNextID
+                        lngNextID += 1
                         drNew("Owner") = "ALL"
                         drNew("CardID") = objCards.selectedCardID
                         ' Clears every column from index 3 on. The ID, Owner and CardID values set
@@ -384,7 +384,7 @@ Partial Public Class clsControler
 
     Private Sub mnuContact_URL_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuContact_URL.Click
         Try
-            Dim strQ As String
+            Dim strURL As String
 
             If grdContacts.CurrentRowIndex = -1 Then
                 MsgBox("you must select a Contact.")
@@ -392,11 +392,11 @@ Partial Public Class clsControler
             End If
 
             Dim objGen As New DBConnector.clsGeneral()
-            strQ = objGen.DBValueToStr(dtContacts.DefaultView.Item(grdContacts.CurrentRowIndex).Item("URL"))
-            If strQ = "" Then
+            strURL = objGen.DBValueToStr(dtContacts.DefaultView.Item(grdContacts.CurrentRowIndex).Item("URL"))
+            If strURL = "" Then
                 MessageBox.Show("This Contact does not have URL associated", "CardPhone", MessageBoxButtons.OK)
             Else
-                Dim uriAddress As Uri = GetWebAddress(strQ)
+                Dim uriAddress As Uri = GetWebAddress(strURL)
                 If uriAddress Is Nothing Then
                     ExceptionHandler.ShowError("Could not open the URL, please validate it.", "CardPhone")
                 Else
@@ -434,10 +434,10 @@ Partial Public Class clsControler
         Dim objDisplayHeader() As String
         Dim objDBHeader() As String
         Dim i As Integer
-        Dim objFiles As frmContactsReport
+        Dim frmReport As frmContactsReport
         Dim dgcColumns As DataColumnCollection
 
-        objFiles = New frmContactsReport()
+        frmReport = New frmContactsReport()
 
         dgcColumns = CType(grdContacts.DataSource, DataTable).Columns
         ' The display and database header arrays run in parallel. Index i in both refers to the
@@ -450,10 +450,10 @@ Partial Public Class clsControler
         Next
         dgcColumns = Nothing
 
-        objFiles.Connection = objConn
-        objFiles.Init(objCards.selectedCardID, objDisplayHeader, objDBHeader)
-        objFiles.ShowDialog(Me.frmContacts)
-        objFiles.Dispose()
+        frmReport.Connection = objConn
+        frmReport.Init(objCards.selectedCardID, objDisplayHeader, objDBHeader)
+        frmReport.ShowDialog(Me.frmContacts)
+        frmReport.Dispose()
     End Sub
 
     Private Sub grdContacts_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles grdContacts.MouseUp
@@ -529,7 +529,7 @@ Partial Public Class clsControler
 
 
     Private Sub objCards_OnSyncRequest() Handles objCards.OnSyncRequest
-        Dim intCurrentID As Long
+        Dim lngCurrentRow As Long
         Dim strSort As String
         Dim dgcContact As BriveVo.GBLDataGrid
 
@@ -540,7 +540,7 @@ Partial Public Class clsControler
 
             dgcContact = grdContacts
             ' Holds the grid row index, not a contact ID.
-            intCurrentID = dgcContact.CurrentRowIndex
+            lngCurrentRow = dgcContact.CurrentRowIndex
             strSort = CType(dgcContact.DataSource, DataTable).DefaultView.sort
             'remove the bracket at the end of sorting
             'if no sort setting exists, do not do a thing
@@ -558,12 +558,12 @@ Partial Public Class clsControler
 
             ' If the saved row is past the end of the reloaded rows, selection falls back to row
             ' 0. For example, row 7 was saved but only 5 rows remain.
-            If CType(dgcContact.DataSource, DataTable).Rows.Count < intCurrentID + 1 Then
+            If CType(dgcContact.DataSource, DataTable).Rows.Count < lngCurrentRow + 1 Then
                 dgcContact.CurrentRowIndex = 0
                 dgcContact.Select(0)
             Else
-                dgcContact.CurrentRowIndex = CType(intCurrentID, Integer)
-                dgcContact.Select(CType(intCurrentID, Integer))
+                dgcContact.CurrentRowIndex = CType(lngCurrentRow, Integer)
+                dgcContact.Select(CType(lngCurrentRow, Integer))
             End If
 
             grdContacts_CurrentCellChanged(Nothing, Nothing)
