@@ -7,7 +7,7 @@ Public Class clsCard
     Private WithEvents btnFinish As System.Windows.Forms.Button
     Private WithEvents btnCancel2 As System.Windows.Forms.Button
     Private WithEvents ctlAutoSync As BriveVo.ctlCheckbox
-    Private WithEvents objFieldChooser As frmCard
+    Private WithEvents frmWizard As frmCard
     Private WithEvents ctlCard As System.Windows.Forms.TabControl
     Private WithEvents ctlShared As BriveVo.ctlCheckbox
     Public Event OnClose(ByVal WasSaved As Boolean, ByVal Selected As EvmeDor.clsContainer)
@@ -45,7 +45,7 @@ Public Class clsCard
 
             ' If the form was closed (and so disposed) or fails validation, a new form is built
             ' before the row is loaded.
-            If objFieldChooser.IsDisposed OrElse objFieldChooser.Validate = False Then
+            If frmWizard.IsDisposed OrElse frmWizard.Validate = False Then
                 InitForm()
             End If
             drCurrent = Value
@@ -94,7 +94,7 @@ Public Class clsCard
             For i = 0 To SelectedContainer.Count - 1
                 ctlChooser.AddToSelected(SelectedContainer.Item(i))
             Next
-            With objFieldChooser
+            With frmWizard
                 Me.mnuHelp = .mnuHelp_Open
                 Me.ctlHelpProvider = .HelpProvider
                 .Show()
@@ -122,7 +122,7 @@ Public Class clsCard
             RaiseEvent OnClose(True, objContainer)
             ' Returning to the first page means the next Show starts the wizard over.
             ctlCard.SelectedIndex = 0
-            objFieldChooser.Hide()
+            frmWizard.Hide()
         Catch ex As Exception
             CalvoRa.ExceptionHandler.ShowError(ex.Message, "CardPhone")
         End Try
@@ -136,19 +136,19 @@ Public Class clsCard
     Private Sub btnCancel1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel1.Click
         RaiseEvent OnClose(False, Nothing)
         ctlCard.SelectedIndex = 0
-        objFieldChooser.Hide()
+        frmWizard.Hide()
     End Sub
     Private Sub btnCancel2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel2.Click
         RaiseEvent OnClose(False, Nothing)
 
         ctlCard.SelectedIndex = 0
 
-        objFieldChooser.Hide()
+        frmWizard.Hide()
     End Sub
     ''' <summary>
     ''' Closing the window counts as a cancel.
     ''' </summary>
-    Private Sub objFieldChooser_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles objFieldChooser.Closed
+    Private Sub frmWizard_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles frmWizard.Closed
         RaiseEvent OnClose(False, Nothing)
         ctlCard.SelectedIndex = 0
     End Sub
@@ -157,8 +157,8 @@ Public Class clsCard
         Try
             ' Assigning the WithEvents fields moves every handler in this class onto the new
             ' form's controls.
-            objFieldChooser = New frmCard()
-            With objFieldChooser
+            frmWizard = New frmCard()
+            With frmWizard
                 ctlChooser = .CtlChooser1
                 btnFinish = .btnFinish
                 btnCancel1 = .btnCancel1

@@ -211,7 +211,7 @@ Public Class clsCards
     Private Sub objCard_OnClose(ByVal WasSaved As Boolean, ByVal Selected As EvmeDor.clsContainer) Handles objCard.OnClose
         Try
             Dim CardTuple As Card 'Creates a tuple to hold the single tab
-            Dim tabModified As TabPage
+            Dim tabNewTab As TabPage
             If WasSaved Then
                 ' Edit mode changes the selected tab in place, while new mode adds a row, a
                 ' tab and a container entry.
@@ -258,22 +258,22 @@ Public Class clsCards
                     rdrReader.Close()
 
                     'Initialize the tab
-                    tabModified = New TabPage
-                    tabModified.Text = CType(objCard.CurrentRow("CardCaption"), String)
-                    tabModified.BorderStyle = BorderStyle.Fixed3D
-                    tabModified.Name = "Card_" & objCard.CurrentRow("ID") 'Name is card_{Card ID}
+                    tabNewTab = New TabPage
+                    tabNewTab.Text = CType(objCard.CurrentRow("CardCaption"), String)
+                    tabNewTab.BorderStyle = BorderStyle.Fixed3D
+                    tabNewTab.Name = "Card_" & objCard.CurrentRow("ID") 'Name is card_{Card ID}
                     If objCard.CurrentRow("Owner") = "ALL" Then
-                        tabModified.ImageIndex = 1
+                        tabNewTab.ImageIndex = 1
                     Else
-                        tabModified.ImageIndex = 0
+                        tabNewTab.ImageIndex = 0
                     End If
                     ' The tab is appended at the end, like the row above, so tab index and row
                     ' index stay in step for ModifyCard.
-                    ctlCards.TabPages.Add(tabModified)
+                    ctlCards.TabPages.Add(tabNewTab)
 
                     'Creates the container based on the card and autosync properties
                     CardTuple = Nothing
-                    With tabModified
+                    With tabNewTab
                         CardTuple.Name = .Name
                         CardTuple.AutoSync = CType(objCard.CurrentRow("AutoSync"), Boolean)
                         If CardTuple.AutoSync = True Then
@@ -284,7 +284,7 @@ Public Class clsCards
                         objCardContainer.Add(CardTuple, CardTuple.Name)
                     End With
                     ctlCards.Update()
-                    ctlCards.SelectedTab = tabModified
+                    ctlCards.SelectedTab = tabNewTab
                     ctlCards.SelectedTab.Controls.AddRange(New System.Windows.Forms.Control() {Me.ctlForm.grdContacts})
                     ctlCards.SelectedTab.Controls.Item(0).Visible = True
                     ' The row added above is the last row of the table, so its ID is the one

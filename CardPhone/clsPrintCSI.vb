@@ -109,7 +109,7 @@ Public Class clsPrintCSI
 
         ' The brush uses the text box colour, so the printout matches the colour set from the font
         ' dialog.
-        Dim fcPrintFont As New SolidBrush(txtData.ForeColor)
+        Dim brPrint As New SolidBrush(txtData.ForeColor)
         strData = txtData.Text
         ' Text built from the chooser ends in CrLf, so the last element is empty and draws
         ' nothing.
@@ -125,13 +125,13 @@ Public Class clsPrintCSI
                     .HasMorePages = True
                     Exit For
                 End If
-                .Graphics.DrawString(arLine, txtData.Font, fcPrintFont, .MarginBounds.Left + 5, sngTop)
+                .Graphics.DrawString(arLine, txtData.Font, brPrint, .MarginBounds.Left + 5, sngTop)
                 sngTop = sngTop + sngLineHeight
             Next
             ' The next page goes on at the first line not drawn; the next job starts at the top.
             intNextLine = If(.HasMorePages, intLine, 0)
         End With
-        fcPrintFont.Dispose()
+        brPrint.Dispose()
     End Sub
     Private Sub cmbZoomList_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbZoomList.SelectedIndexChanged
         ' Entry positions map to zoom factors, so the combo list order must stay in step with

@@ -24,7 +24,7 @@ Public Class clsSettings
     Private m_intGridRowColor As Integer
     Private m_intGridAlternateRowColor As Integer
     Private m_intGridHeaderColor As Integer
-    Private m_intGridFont As Font
+    Private m_fntGridFont As Font
     Private m_intScreenSplit As Integer
     Private objIni As GBLINI.INIActivator
     'Variable Pointing to the Form
@@ -209,10 +209,10 @@ Public Class clsSettings
     ''' </summary>
     Public Property GridFont() As Font
         Get
-            Return m_intGridFont
+            Return m_fntGridFont
         End Get
         Set(ByVal Value As Font)
-            m_intGridFont = Value
+            m_fntGridFont = Value
         End Set
     End Property
     Public Property ScreenSplit() As Integer

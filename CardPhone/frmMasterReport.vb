@@ -46,7 +46,7 @@ Public Class frmMasterReport
     Protected Function ExportReport(ByVal Report As Object, ByVal ReportType As ReportTypes, ByVal Params() As ParameterValue) As Byte()
         Dim ExportOptions As New ExportOptions
         Dim MyParameterValues As ParameterValues
-        Dim Btr() As Byte
+        Dim abytReport() As Byte
         Dim I As Integer
 
         ' Each report type sets its export format; Excel keeps the default format options.
@@ -83,10 +83,10 @@ Public Class frmMasterReport
 
         'Export the file
         Dim StreamResult As System.IO.Stream = Report.FormatEngine.ExportToStream(ExportRequestContext)
-        ReDim Btr(CInt(StreamResult.Length) - 1)
-        StreamResult.Read(Btr, 0, CInt(StreamResult.Length))
+        ReDim abytReport(CInt(StreamResult.Length) - 1)
+        StreamResult.Read(abytReport, 0, CInt(StreamResult.Length))
         StreamResult.Close()
-        Return Btr
+        Return abytReport
     End Function
 
     Protected Sub DoLogon(ByVal Report As Object)
