@@ -11,7 +11,7 @@ Public Class clsNotes
     Private WithEvents objNotes As frmNotes
     Private objConn As clsDbConnector
     Private m_lngContactID As Long
-    Private blnIsNewContact As Boolean
+    Private blnIsNewNote As Boolean
     Private WithEvents tlbNotes As ToolBar
     Private WithEvents btnCancel As Button
     Private WithEvents dlgFont As FontDialog
@@ -53,7 +53,7 @@ Public Class clsNotes
             Dim hndNotes As IntPtr = txtNotes.Handle
             rdData = objConn.ExecuteQueryStatement("select Notes from Notes where ContactID = " & m_lngContactID, False)
             If rdData.Read Then
-                blnIsNewContact = False
+                blnIsNewNote = False
                 ' A stored value that is not valid RTF, or that cannot be read as a string, leaves
                 ' the box empty instead of failing.
                 Try
@@ -62,7 +62,7 @@ Public Class clsNotes
                     txtNotes.Rtf = ""
                 End Try
             Else
-                blnIsNewContact = True
+                blnIsNewNote = True
                 txtNotes.Rtf = ""
             End If
             rdData.Close()
@@ -93,7 +93,7 @@ Public Class clsNotes
     Private Sub btnSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSave.Click
         Dim strSQL As System.Text.StringBuilder
         Try
-            If blnIsNewContact Then
+            If blnIsNewNote Then
                 ' The last character of Rtf is dropped before storing. Single quotes are doubled
                 ' so the text fits inside the SQL literal, e.g. it's becomes it''s.
                 objConn.ExecuteStatement("Insert Into Notes(ContactID,Notes) values(" & m_lngContactID & ",'" & txtNotes.Rtf.Substring(0, txtNotes.Rtf.Length - 1).Replace("'", "''") & "')", False)
